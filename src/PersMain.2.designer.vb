@@ -1,0 +1,69 @@
+Imports System.Windows.Forms
+
+Partial Class PersMain
+  Inherits TORTERIO.PlugInLib.AbstractPlugInUC
+
+  Friend WithEvents toolTipMain As System.Windows.Forms.ToolTip
+  Friend WithEvents errPro As System.Windows.Forms.ErrorProvider
+  Friend WithEvents DataGridViewImageColumn1 As System.Windows.Forms.DataGridViewImageColumn
+  Friend WithEvents panMain As System.Windows.Forms.Panel
+  Friend WithEvents tabMain As System.Windows.Forms.TabControl
+  Friend WithEvents tpLiegList As System.Windows.Forms.TabPage
+  Friend WithEvents tpDesign As System.Windows.Forms.TabPage
+  Friend WithEvents panNoDataSource As System.Windows.Forms.Panel
+  Friend WithEvents Label38 As System.Windows.Forms.Label
+  Friend WithEvents panTop As System.Windows.Forms.Panel
+  Friend WithEvents lblFilter As System.Windows.Forms.Label
+  Friend WithEvents Timer1 As System.Windows.Forms.Timer
+  Friend WithEvents panPers As System.Windows.Forms.SplitContainer
+  Friend WithEvents mnuNew As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents mnuDelete As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents mnuSelectAll As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents mnuDeselectAll As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents mnuInvert As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents mnuFirstLine As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents mnuLastLine As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents mnuUncutLines As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents lblNoRights As System.Windows.Forms.Label
+  Friend WithEvents KopierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents cmbAbteilung As System.Windows.Forms.ComboBox
+  Friend WithEvents Label1 As System.Windows.Forms.Label
+  Friend WithEvents dtp1 As System.Windows.Forms.DateTimePicker
+  Friend WithEvents cmbAuswahl As System.Windows.Forms.ComboBox
+  Friend WithEvents chkFilter As System.Windows.Forms.CheckBox
+  Friend WithEvents pNormal As System.Windows.Forms.Panel
+  Friend WithEvents pPension As System.Windows.Forms.Panel
+  Friend WithEvents pAusgetreten As System.Windows.Forms.Panel
+  Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+  Friend WithEvents Label2 As System.Windows.Forms.Label
+  Friend WithEvents Label3 As System.Windows.Forms.Label
+  Friend WithEvents Label4 As System.Windows.Forms.Label
+  Friend WithEvents pAbwesend As System.Windows.Forms.Panel
+  Friend WithEvents Label5 As System.Windows.Forms.Label
+  Friend WithEvents lnkDetails As System.Windows.Forms.LinkLabel
+  Friend WithEvents cms As System.Windows.Forms.ContextMenuStrip
+  Friend WithEvents cmsAdd As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+  Friend WithEvents cmbGTLT As System.Windows.Forms.ComboBox
+  Friend WithEvents cmbPerstypen As System.Windows.Forms.ComboBox
+  Friend WithEvents Label6 As System.Windows.Forms.Label
+  Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+  Friend WithEvents tabPers As System.Windows.Forms.TabPage
+  Friend WithEvents tabAusweis As System.Windows.Forms.TabPage
+  Friend WithEvents dgAusweis As TORTERIO.TORTERIO_DataGridView
+  Friend WithEvents cmsAusweis As System.Windows.Forms.ContextMenuStrip
+  Friend WithEvents cmnAddAusweis As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents cmnEditAusweis As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents DataGridFilterBox1 As TORTERIO.DataGridFilterBox
+  Friend WithEvents FlowLayoutPanel1 As FlowLayoutPanel
+  Friend WithEvents FlowLayoutPanel2 As FlowLayoutPanel
+  Friend WithEvents chkAusgetretene As CheckBox
+  Friend WithEvents cmdVerwaltung As System.Windows.Forms.Button
+  Friend WithEvents cmsVerwaltung As System.Windows.Forms.ContextMenuStrip
+  Friend WithEvents cmnuDatenimport As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tabTitel As System.Windows.Forms.TabPage
+  Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+  Friend WithEvents lbTitel As System.Windows.Forms.Label
+End Class
