@@ -7,16 +7,16 @@ Imports ISH.BLL.Documents.DocumentHelper
 Imports ISH.BLL.PM.Parameters
 
 ''' <summary>
-''' Shared data-access functions over an ISHDataSource. Errors are shown through MsgBox or
+''' Shared data-access functions over an TORTERIODataSource. Errors are shown through MsgBox or
 ''' LogHandler, and the function then returns False, 0 or Nothing instead of throwing, so callers
 ''' must check the result.
 ''' </summary>
 Public Class DBLayer
 
-  Private m_ds As ISHDataSource
+  Private m_ds As TORTERIODataSource
   Private tDocID As New List(Of Integer)
 
-  Public Shared Function GetDistinctDstnrk(ByVal ds As ISHDataSource) As DataTable
+  Public Shared Function GetDistinctDstnrk(ByVal ds As TORTERIODataSource) As DataTable
 
     Try
       ' len ignores trailing spaces, so null, empty and blank-only values are left out.
@@ -32,7 +32,7 @@ Public Class DBLayer
   End Function
 
 
-  Public Shared Function UpdatePerson(ByVal ds As ISHDataSource, ByRef dr As DataRow, ByVal Perstype As Integer, ByVal abwVon As Boolean, ByVal abwBis As Boolean,
+  Public Shared Function UpdatePerson(ByVal ds As TORTERIODataSource, ByRef dr As DataRow, ByVal Perstype As Integer, ByVal abwVon As Boolean, ByVal abwBis As Boolean,
                                       ByVal Eindat As Boolean, ByVal Ausdat As Boolean, ByVal PensDat As Boolean, PersTypeVisible As Boolean,
                                       GebDat As Boolean, BEXAUSM As Boolean) As Boolean
 
@@ -195,7 +195,7 @@ Public Class DBLayer
   ''' True means the external number is free, i.e. no other pnr uses it. On an exception the
   ''' function falls through and returns False, the default of Boolean.
   ''' </summary>
-  Public Shared Function CheckExtPNRExist(ds As ISHDataSource, extpnr As String, pnr As String) As Boolean
+  Public Shared Function CheckExtPNRExist(ds As TORTERIODataSource, extpnr As String, pnr As String) As Boolean
     Try
 
       Dim strSQL As String = "Select * from T_FMS_Person where PNRExtern = '" & SqlText(extpnr) & "' and pnr <> '" & SqlText(pnr) & "'"
@@ -211,7 +211,7 @@ Public Class DBLayer
 
   End Function
 
-  Public Shared Function GetPnrVorhanden(ds As ISHDataSource, PNR As String) As Boolean
+  Public Shared Function GetPnrVorhanden(ds As TORTERIODataSource, PNR As String) As Boolean
     Try
       Dim strSQL As String = "select * from t_fms_person where pnr='" & SqlText(PNR) & "'"
       Dim dt As DataTable = ds.RunQuery(strSQL)
@@ -230,7 +230,7 @@ Public Class DBLayer
   ''' Returns Nothing when the person table has no MANDANT_ID column, or on any error, including a
   ''' pnr with no row.
   ''' </summary>
-  Public Shared Function GetMandantName(ds As ISHDataSource, pnr As String) As DataRow
+  Public Shared Function GetMandantName(ds As TORTERIODataSource, pnr As String) As DataRow
     Try
 
       Dim strSQL As String = "Select * from T_FMS_Person where pnr = '" & SqlText(pnr) & "'"
@@ -251,7 +251,7 @@ Public Class DBLayer
   ''' <summary>
   ''' Returns 0 when the lookup fails.
   ''' </summary>
-  Public Shared Function GetIxUserId(ds As ISHDataSource, pnr As String) As Integer
+  Public Shared Function GetIxUserId(ds As TORTERIODataSource, pnr As String) As Integer
     Dim intIxUserId As Integer = 0
     Dim strSQL As String = "select Id from ixUser where PNR ='" & SqlText(pnr) & "'"
     Try
@@ -263,7 +263,7 @@ Public Class DBLayer
     Return intIxUserId
   End Function
 
-  Public Shared Function UpdateVirtuellePerson(ds As ISHDataSource, PNR As String, FNamVirtuell As String) As Boolean
+  Public Shared Function UpdateVirtuellePerson(ds As TORTERIODataSource, PNR As String, FNamVirtuell As String) As Boolean
     Try
       Dim insup As New InsertUpateManager(ds, "T_FMS_PERSON")
       insup.AddDataParameter("fnam", FNamVirtuell)
@@ -280,7 +280,7 @@ Public Class DBLayer
     End Try
   End Function
 
-  Public Shared Function GetAlleTitelToLiegID(ds As ISHDataSource) As DataTable
+  Public Shared Function GetAlleTitelToLiegID(ds As TORTERIODataSource) As DataTable
     Try
 
       Dim strSQL As String = "select titel.*,wirtschaftskoerper from T_FMS_PERSON_TITEL_TO_LIEGID as titel" & vbNewLine
@@ -297,7 +297,7 @@ Public Class DBLayer
   ''' <summary>
   ''' The caller supplies the column name. The result column is always named titel.
   ''' </summary>
-  Public Shared Function GetAlleTitel(ds As ISHDataSource, Spaltenname As String) As DataTable
+  Public Shared Function GetAlleTitel(ds As TORTERIODataSource, Spaltenname As String) As DataTable
     Try
 
       Dim strSQL As String = "select distinct " & Spaltenname & " as titel from T_FMS_PERSON order by " & Spaltenname
@@ -309,7 +309,7 @@ Public Class DBLayer
     End Try
   End Function
 
-  Public Shared Function InsertNewTitel(ds As ISHDataSource, OldValue As String, NewValue As String, LiegID As String, Titelunterscheidung As String, Geschlecht As String, userId As Integer) As Boolean
+  Public Shared Function InsertNewTitel(ds As TORTERIODataSource, OldValue As String, NewValue As String, LiegID As String, Titelunterscheidung As String, Geschlecht As String, userId As Integer) As Boolean
     Try
 
       Dim insup As New InsertUpateManager(ds, "T_FMS_PERSON_TITEL_TO_LIEGID")
@@ -335,7 +335,7 @@ Public Class DBLayer
   ''' <summary>
   ''' The update is keyed by autoid. unterscheidung and the creation fields are not changed here.
   ''' </summary>
-  Public Shared Function UpdateNewTitel(ds As ISHDataSource, dr As DataRow, userId As Integer) As Boolean
+  Public Shared Function UpdateNewTitel(ds As TORTERIODataSource, dr As DataRow, userId As Integer) As Boolean
     Try
 
       Dim insup As New InsertUpateManager(ds, "T_FMS_PERSON_TITEL_TO_LIEGID")
@@ -355,7 +355,7 @@ Public Class DBLayer
     End Try
   End Function
 
-  Public Shared Function DeleteNewTitel(ds As ISHDataSource, AutoidNewtitel As Integer) As Boolean
+  Public Shared Function DeleteNewTitel(ds As TORTERIODataSource, AutoidNewtitel As Integer) As Boolean
     Try
 
       Dim strSQL As String = "delete from T_FMS_PERSON_TITEL_TO_LIEGID where autoid=" & AutoidNewtitel
@@ -368,7 +368,7 @@ Public Class DBLayer
     End Try
   End Function
 
-  Public Shared Function InsertMitarbeitertyp(ds As ISHDataSource, Mitarbeitertyp As String) As Boolean
+  Public Shared Function InsertMitarbeitertyp(ds As TORTERIODataSource, Mitarbeitertyp As String) As Boolean
     Try
 
       ' A new type id is the highest id below 10000 plus 10, e.g. a max of 40 gives 50. Ids from
@@ -388,7 +388,7 @@ Public Class DBLayer
       Return False
     End Try
   End Function
-  Public Shared Sub UpdateMitarbeitertyp(ds As ISHDataSource, dr As DataRow)
+  Public Shared Sub UpdateMitarbeitertyp(ds As TORTERIODataSource, dr As DataRow)
     Try
 
       Dim insup As New InsertUpateManager(ds, "t_fms_person_typ")
@@ -399,7 +399,7 @@ Public Class DBLayer
       MsgBox("Fehler beim Update des Mitarbeitertyps " & ex.Message, MsgBoxStyle.Critical)
     End Try
   End Sub
-  Public Shared Function DeleteMitarbeitertyp(ds As ISHDataSource, perstype As Integer) As Boolean
+  Public Shared Function DeleteMitarbeitertyp(ds As TORTERIODataSource, perstype As Integer) As Boolean
     Try
 
       ' A type is deleted only when no person row references it.
@@ -420,7 +420,7 @@ Public Class DBLayer
     End Try
   End Function
 
-  Public Shared Function SpeichernZusaetzlicheDaten(ds As ISHDataSource, pnr As String, Dvernr As Integer, Bemerkung As String, Vorgesetzter As String, Beschaeftigungsart As String, Mentor As String, Rohrpost As String, keineBelegungNotwendig As Boolean) As Boolean
+  Public Shared Function SpeichernZusaetzlicheDaten(ds As TORTERIODataSource, pnr As String, Dvernr As Integer, Bemerkung As String, Vorgesetzter As String, Beschaeftigungsart As String, Mentor As String, Rohrpost As String, keineBelegungNotwendig As Boolean) As Boolean
     Try
 
       ' Extra data is kept per pnr and dvernr: insert when no row exists, otherwise update.
@@ -455,7 +455,7 @@ Public Class DBLayer
 
   End Function
 
-  Public Shared Function GetErinnerungsdatumByPNR(ds As ISHDataSource, PNR As String, FilterArt As String, NurZukuenftigeAnzeigen As Boolean, ShowInaktive As Boolean) As DataTable
+  Public Shared Function GetErinnerungsdatumByPNR(ds As TORTERIODataSource, PNR As String, FilterArt As String, NurZukuenftigeAnzeigen As Boolean, ShowInaktive As Boolean) As DataTable
     Try
       ' Style 104 formats the date as dd.mm.yyyy into erinnerungdt, which UpdateErinnerung reads
       ' back. dokumente and ZusaetzlicheEmail are extra columns for the grid, and
@@ -488,7 +488,7 @@ Public Class DBLayer
     End Try
   End Function
 
-  Public Shared Function InsertErinnerung(ds As ISHDataSource, PNR As String, Erinnerungsdatum As DateTime, Art As String, Anmerkung As String, Beschreibung As String, userId As Integer) As Boolean
+  Public Shared Function InsertErinnerung(ds As TORTERIODataSource, PNR As String, Erinnerungsdatum As DateTime, Art As String, Anmerkung As String, Beschreibung As String, userId As Integer) As Boolean
     Try
       Dim insup As New InsertUpateManager(ds, "T_FMS_PERSON_Erinnerung")
       insup.AddDataParameter("pnr", PNR)
@@ -520,7 +520,7 @@ Public Class DBLayer
 
   End Function
 
-  Public Shared Function UpdateErinnerung(ds As ISHDataSource, dr As DataRow, userId As Integer) As Boolean
+  Public Shared Function UpdateErinnerung(ds As TORTERIODataSource, dr As DataRow, userId As Integer) As Boolean
     Try
       Dim insup As New InsertUpateManager(ds, "T_FMS_PERSON_Erinnerung")
       insup.AddDataParameter("pnr", dr("PNR"))
@@ -553,7 +553,7 @@ Public Class DBLayer
     End Try
   End Function
 
-  Public Shared Function DeleteErinnerung(ds As ISHDataSource, autoidErinnerung As Integer, ListDocID As List(Of Integer), PluginManager As PlugInLib.PlugInManager) As Boolean
+  Public Shared Function DeleteErinnerung(ds As TORTERIODataSource, autoidErinnerung As Integer, ListDocID As List(Of Integer), PluginManager As PlugInLib.PlugInManager) As Boolean
     Try
       ' The row is deleted first, then the documents, then the event. If a RemoveDocument call
       ' throws, the remaining documents and the event stay, and False is returned.
@@ -573,7 +573,7 @@ Public Class DBLayer
     End Try
   End Function
 
-  Public Shared Function GetDokumenteErinnerungtoPNR(ds As ISHDataSource, RKV_ID As String) As List(Of Integer)
+  Public Shared Function GetDokumenteErinnerungtoPNR(ds As TORTERIODataSource, RKV_ID As String) As List(Of Integer)
     Try
       Dim strSQL As String = "select docid from T_DOC_EXT" & vbNewLine
       ' Only documents with category 1450 and wid 20 linked to the given rkv_id are listed.

@@ -12,7 +12,7 @@ Imports ISH.BLL.DRARALIO
 ''' slips.
 ''' </summary>
 Public Class FEditAusweis
-    Dim m_ds As ISHDataSource
+    Dim m_ds As TORTERIODataSource
     Dim m_mode As EnumAusweis
     Dim m_AusweisAutoid As Integer
     Dim m_PnrZuw As Boolean
@@ -23,7 +23,7 @@ Public Class FEditAusweis
     ''' Status selects a new card or editing. AusweisAutoID is the card record's id, and 0 means not
     ''' yet saved.
     ''' </summary>
-    Public Sub New(ds As ISHDataSource, Status As EnumAusweis, AusweisAutoID As Integer, PnrZuw As Boolean)
+    Public Sub New(ds As TORTERIODataSource, Status As EnumAusweis, AusweisAutoID As Integer, PnrZuw As Boolean)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()

@@ -3,9 +3,9 @@ Imports ISH.BLL
 Imports ISH.BLL.FMPerson
 
 Public Class FPersAdd
-    Dim m_ds As ISH.XMLStructure.ISHDataSource
+    Dim m_ds As TORTERIO.XMLStructure.TORTERIODataSource
 
-    Sub New(ByVal ds As ISH.XMLStructure.ISHDataSource)
+    Sub New(ByVal ds As TORTERIO.XMLStructure.TORTERIODataSource)
         ' This call is required by the designer.
         InitializeComponent()
 

@@ -69,25 +69,24 @@ Partial Public Class [PersMain]
     ''' <summary>
     ''' Security Provider
     ''' </summary>
-    Friend m_SecProvider As TORTERIO.Security.Interfaces.ISecurityProvider
+    Friend m_SecProvider As Secure.Interface.ISecurityProvider
 
     ''' <summary>
     ''' Security Provider
     ''' </summary>
-    Friend m_SecPolicy As TORTERIO.Security.Interfaces.ISecurityPolicy
+    Friend m_SecPolicy As Secure.Interface.ISecurityPolicy
     ''' <summary>
     ''' Security Provider Ausweis
     ''' </summary>
-    Friend m_SecPolicyAusweis As TORTERIO.Security.Interfaces.ISecurityPolicy
+    Friend m_SecPolicyAusweis As Secure.Interface.ISecurityPolicy
     ''' <summary>
     ''' Security Provider VirtuellePerson
     ''' </summary>
-    Friend m_SecPolicyVirtuellePerson As TORTERIO.Security.Interfaces.ISecurityPolicy
+    Friend m_SecPolicyVirtuellePerson As Secure.Interface.ISecurityPolicy
 
-    Friend m_SecPolicyBelegung As TORTERIO.Security.Interfaces.ISecurityPolicy
+    Friend m_SecPolicyBelegung As Secure.Interface.ISecurityPolicy
 
-    Friend m_SecPolicyZALROTIX As TORTERIO.Security.Interfaces.ISecurityPolicy
-    Private m_MandantId As String
+    Friend m_SecPolicyZALROTIX As Secure.Interface.ISecurityPolicy
 
 
 #End Region

@@ -12,9 +12,6 @@ Imports TORTERIO.TORTERIOCollections
 Partial Public Class PersMain
     Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
-    Private m_SecPolicyZALROTIX As ISecurityPolicy
-
-    Friend WithEvents cmnuZALROTIXPersonaldatenimport As Windows.Forms.ToolStripMenuItem
 
     Private Sub CheckDataSource()
         ' If there is no active project or no matching data source, nothing changes here, and
@@ -41,7 +38,7 @@ Partial Public Class PersMain
             ' rights threshold and in LoadStruktur as a column width, so changing it changes both.
             If m_SecPolicy.GroupLevel <= PersMain.DOC_WID_ITEMZeugnis Then
                 cmdVerwaltung.Visible = True
-                cmnBWTImport.Enabled = True
+                cmnSOLDERIOImport.Enabled = True
                 cmnuDatenimport.Enabled = False
 
                 Call TORTERIO.BLL.FMCommon.AddDeleteColumnToDG(dgPers)

@@ -126,7 +126,7 @@ Partial Public Class PersMain
                     strSql &= "and len(fms.pensdt) > 0  and convert(date,fms.penSDT,103) " & strOperator & " convert(date,'" & dtp1.Value.ToString & "',103)" & vbNewLine
                 ElseIf cmbAuswahl.Text = "Abwesend von" Then
                     strSql &= "and len(fms.AbwVon) > 0  and convert(date,fms.AbwVon,103) " & strOperator & " convert(date,'" & dtp1.Value.ToString & "',103)" & vbNewLine
-                ElseIf cmbAuswahl.Text = " Abwesend bis" Then
+                ElseIf cmbAuswahl.Text = "Abwesend bis" Then
                     strSql &= "and len(fms.AbwBis) > 0  and convert(date,fms.AbwBis,103) " & strOperator & "convert(date,'" & dtp1.Value.ToString & "',103)" & vbNewLine
                 End If
             End If

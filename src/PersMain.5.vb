@@ -247,12 +247,12 @@ Partial Public Class PersMain
             ' The checkbox column is bound to zuwpnr and shows whether the card is assigned to a
             ' person.
             AddCheckboxColumnToDG(dgAusweis, "colZuw", "Pers. Zuweisung", "zuwpnr", 70, DataGridViewAutoSizeColumnsMode.None, True, True, False)
-            AddTextboxColumnToDG(dgAusweis, "colAusweisnr", "Nr.", "ausweisnr", DOC_WID_ITEM, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            AddTextboxColumnToDG(dgAusweis, "colDienststelle", "Dienststelle", "dienststelle", DOC_WID_ITEM, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            AddTextboxColumnToDG(dgAusweis, "colIdent", "Name", "ident", DOC_WID_ITEM, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            AddTextboxColumnToDG(dgAusweis, "colGebDat", "Geburtsdatum", "gebdat", DOC_WID_ITEM, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            AddTextboxColumnToDG(dgAusweis, "colAusDat", "Ausgabedatum", "ausdat", DOC_WID_ITEM, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            AddTextboxColumnToDG(dgAusweis, "colRucekgabedatum", "Rückdatum", "rueckdat", DOC_WID_ITEM, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colAusweisnr", "Nr.", "ausweisnr", DOC_WID_ITEM, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colDienststelle", "Dienststelle", "dienststelle", DOC_WID_ITEM, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colIdent", "Name", "ident", DOC_WID_ITEM, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colGebDat", "Geburtsdatum", "gebdat", DOC_WID_ITEM, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colAusDat", "Ausgabedatum", "ausdat", DOC_WID_ITEM, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colRucekgabedatum", "Rückdatum", "rueckdat", DOC_WID_ITEM, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 
             AddEditColumnToDG(dgAusweis)
 

@@ -11,7 +11,7 @@ Imports System.Data.SqlClient
 Imports ISH.RKVView.CommonUIControls
 #End Region
 Partial Public Class PersMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
 
 #Region "Events"
@@ -204,7 +204,7 @@ Partial Public Class PersMain
             If e.Control Then
                 Select Case e.KeyCode
                     Case Keys.C
-                        ISH.Utilites.Clipboard.SetText(FormatPersonRow(dgPers.SelectedRows(0), "fnam + ' ' + vnam + ' (' + pnr + ')'"))
+                        TORTERIO.Utilites.Clipboard.SetText(FormatPersonRow(dgPers.SelectedRows(0), "fnam + ' ' + vnam + ' (' + pnr + ')'"))
 
                         e.Handled = True
                 End Select
@@ -220,7 +220,7 @@ Partial Public Class PersMain
             If ((e.Button = Windows.Forms.MouseButtons.Left) _
                         AndAlso (hti.RowIndex >= 0) AndAlso (hti.ColumnIndex >= 0) AndAlso (dgPers.Columns(hti.ColumnIndex).Name <> "colRechtZuUser") AndAlso (dgPers.Columns(hti.ColumnIndex).Name <> "colAbtReicht") AndAlso (dgPers.Columns(hti.ColumnIndex).Name <> "colDokumente") AndAlso (dgPers.Columns(hti.ColumnIndex).Name <> "colDelete")) Then
                 Dim row As DataGridViewRow = dgPers.Rows(hti.RowIndex)
-                Dim dragDropAllRowsController As New ISH.PersonalDatenDragDrop(FormatPersonRow(row, "fnam + ' ' + vnam + ' (' + pnr + ')'"), vbLf)
+                Dim dragDropAllRowsController As New TORTERIO.PersonalDatenDragDrop(FormatPersonRow(row, "fnam + ' ' + vnam + ' (' + pnr + ')'"), vbLf)
                 dgPers.DoDragDrop(dragDropAllRowsController, DragDropEffects.Copy)
             End If
 
@@ -245,7 +245,7 @@ Partial Public Class PersMain
     Function FormatPersonRow(row As DataGridViewRow, Optional defaultFormat As String = "fnam + ' ' + vnam + ' (' + pnr + ')'") As String
         Dim result As String = ""
         Try
-            Dim strFormat As String = ISH.PropertyService.[Get](Of String)("RKVView.Personaldatenverwaltung.DragFormat", defaultFormat)
+            Dim strFormat As String = TORTERIO.PropertyService.[Get](Of String)("RKVView.Personaldatenverwaltung.DragFormat", defaultFormat)
             Dim rowView As DataRowView = CType(row.DataBoundItem, DataRowView)
 
             Dim Table As DataTable = rowView.Row.Table.Clone()
@@ -269,7 +269,7 @@ Partial Public Class PersMain
 #Region "Context Menu"
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim schluessel As String = ""
-        Dim myselector As New ISH.BLL.Persons.PersonSelector(schluessel, 4, m_datasource, "T_FMS_PERSON")
+        Dim myselector As New TORTERIO.BLL.Persons.PersonSelector(schluessel, 4, m_datasource, "T_FMS_PERSON")
 
 
         If (myselector.ShowSelector(Nothing) = DialogResult.OK) Then
@@ -322,7 +322,7 @@ Partial Public Class PersMain
 
             If (MsgBox("Wollen Sie den Ident der Virtuellen Personen wirklich aktualisieren?", MsgBoxStyle.YesNo)) = MsgBoxResult.Yes Then
 
-                Dim mandant As Object = ISH.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser.MandantId
+                Dim mandant As Object = TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser.MandantId
 
                 'Identifikator Virtuelle bzw Externe Personen berechnen und ablegen
                 tabVirtuelle = BLL.FMPerson.GetPersonen(m_datasource, True, "Bitte wählen...", enumPersTypes.virtuell, True, mandant, "T_FMS_PERSON", "T_FMS_PERSON_TYP")

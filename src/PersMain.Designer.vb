@@ -1,8 +1,8 @@
 Imports ISH.Classes
-Imports ISH.ISH_Theming
+Imports TORTERIO.TORTERIO_Theming
 
 Partial Class PersMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich.
@@ -27,7 +27,7 @@ Partial Class PersMain
         Me.DataGridViewImageColumn1 = New System.Windows.Forms.DataGridViewImageColumn()
         Me.errPro = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.tabPers = New System.Windows.Forms.TabPage()
-        Me.dgPers = New ISH.ADGV.AdvancedDataGridView()
+        Me.dgPers = New TORTERIO.ADGV.AdvancedDataGridView()
         Me.cms = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cmsAdd = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuVirtuellePersonAdd = New System.Windows.Forms.ToolStripMenuItem()
@@ -43,7 +43,7 @@ Partial Class PersMain
         Me.cmdSaveAnsicht = New System.Windows.Forms.Button()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.tabAusweis = New System.Windows.Forms.TabPage()
-        Me.dgAusweis = New ISH.ISH_DataGridView()
+        Me.dgAusweis = New TORTERIO.TORTERIO_DataGridView()
         Me.cmsAusweis = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cmnAddAusweis = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnEditAusweis = New System.Windows.Forms.ToolStripMenuItem()
@@ -53,7 +53,7 @@ Partial Class PersMain
         Me.Label8 = New System.Windows.Forms.Label()
         Me.cmbTitel = New System.Windows.Forms.ComboBox()
         Me.tbNeuerTitel = New System.Windows.Forms.TextBox()
-        Me.dgTitelNeu = New ISH.ISH_DataGridView()
+        Me.dgTitelNeu = New TORTERIO.TORTERIO_DataGridView()
         Me.FlowLayoutPanel3 = New System.Windows.Forms.FlowLayoutPanel()
         Me.cmdCancel = New System.Windows.Forms.Button()
         Me.cmdSaveTitel = New System.Windows.Forms.Button()
@@ -63,12 +63,12 @@ Partial Class PersMain
         Me.Label9 = New System.Windows.Forms.Label()
         Me.cmbTitelart = New System.Windows.Forms.ComboBox()
         Me.FlowLayoutPanel4 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox2 = New ISH.DataGridFilterBox()
+        Me.DataGridFilterBox2 = New TORTERIO.DataGridFilterBox()
         Me.lbAnzahl = New System.Windows.Forms.Label()
         Me.cmbGeschlecht = New System.Windows.Forms.ComboBox()
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
         Me.lblFilter = New System.Windows.Forms.Label()
-        Me.DataGridFilterBox1 = New ISH.DataGridFilterBox()
+        Me.DataGridFilterBox1 = New TORTERIO.DataGridFilterBox()
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.cmbPerstypen = New System.Windows.Forms.ComboBox()
@@ -119,7 +119,7 @@ Partial Class PersMain
         Me.mnuUncutLines = New System.Windows.Forms.ToolStripMenuItem()
         Me.panTop = New System.Windows.Forms.Panel()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
-        Me.hlp = New ISH.BLL.ISHHelpProvider()
+        Me.hlp = New TORTERIO.BLL.TORTERIOHelpProvider()
         CType(Me.errPro, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tabPers.SuspendLayout()
         CType(Me.dgPers, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -170,7 +170,6 @@ Partial Class PersMain
         'tabPers
         '
         Me.tabPers.Controls.Add(Me.dgPers)
-        Me.errPro.SetIconAlignment(Me.tabPers, System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
         Me.tabPers.Location = New System.Drawing.Point(4, 22)
         Me.tabPers.Name = "tabPers"
         Me.tabPers.Padding = New System.Windows.Forms.Padding(3)
@@ -199,7 +198,7 @@ Partial Class PersMain
         Me.dgPers.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle11
         Me.dgPers.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgPers.ContextMenuStrip = Me.cms
-        Me.dgPers.DefaultCellBehavior = ISH.ADGV.ADGVColumnHeaderCellBehavior.CellSelect
+        Me.dgPers.DefaultCellBehavior = TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.CellSelect
         DataGridViewCellStyle12.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle12.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle12.Font = New System.Drawing.Font("Arial", 9.0!)
@@ -208,7 +207,7 @@ Partial Class PersMain
         DataGridViewCellStyle12.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle12.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgPers.DefaultCellStyle = DataGridViewCellStyle12
-        Me.dgPers.DefaultDateTimeGrouping = ISH.ADGV.ADGVFilterMenuDateTimeGrouping.Years
+        Me.dgPers.DefaultDateTimeGrouping = TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.Years
         Me.dgPers.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgPers.EnableHeadersVisualStyles = False
         Me.dgPers.Font = New System.Drawing.Font("Arial", 9.0!)

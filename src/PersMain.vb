@@ -23,69 +23,18 @@ Partial Public Class PersMain
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents Label8 As Label
-    Friend WithEvents cmbTitel As ComboBox
-    Friend WithEvents tbNeuerTitel As TextBox
-    Friend WithEvents cmdAddTitel As Button
-    Friend WithEvents dgTitelNeu As ISH.ISH_DataGridView
-    Friend WithEvents FlowLayoutPanel3 As FlowLayoutPanel
-    Friend WithEvents cmdCancel As Button
-    Friend WithEvents cmdSaveTitel As Button
-    Friend WithEvents Label7 As Label
-    Friend WithEvents cmbLiegenschaftTitel As ComboBox
-    Friend WithEvents Label9 As Label
-    Friend WithEvents cmbTitelart As ComboBox
-    Friend WithEvents FlowLayoutPanel4 As FlowLayoutPanel
-    Friend WithEvents DataGridFilterBox2 As ISH.DataGridFilterBox
-    Friend WithEvents lbAnzahl As Label
-    Friend WithEvents cmbGeschlecht As ComboBox
-    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
-    Friend WithEvents cmnAlleAuswaehlen As ToolStripMenuItem
-    Friend WithEvents cmnuKeineAuswaehlen As ToolStripMenuItem
-    Friend WithEvents cmnBWTImport As ToolStripMenuItem
-    Friend WithEvents BWTImport2ToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents OEBBPersdatenabgleichToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents Button1 As Button
-    Friend WithEvents cmnuVirtuellePersonAdd As ToolStripMenuItem
-    Friend WithEvents cmnuVirtuellePersonEdit As ToolStripMenuItem
-    Friend WithEvents cmnuPersZuVirtuellerPers As ToolStripMenuItem
-    Friend WithEvents cmnuIdentVirtuelleUpdate As ToolStripMenuItem
-    Friend WithEvents dgPers As ISH.ADGV.AdvancedDataGridView
-    Friend WithEvents picReload As PictureBox
-    Friend WithEvents chkBelegDaten As CheckBox
-    Friend WithEvents cmnuGKNOEPersonaldatenimport As ToolStripMenuItem
-    Friend WithEvents hlp As ISH.BLL.ISHHelpProvider
-    Friend WithEvents chkShowAdditionalColumns As CheckBox
-    Friend WithEvents cmdSaveAnsicht As Button
 
 #Region "Field"
 
-    Private m_SelectedGraphNode As ISHGraphNode
 
-    ''' <summary>
-    ''' This starts as False, so event-driven code gated on it is off until it is set.
-    ''' </summary>
-    Private m_EventsEnabled As Boolean
-    Private m_datasource As ISHDataSource
-    Private m_SecPolicy As Secure.Interface.ISecurityPolicy
-    Private m_SecPolicyAusweis As Secure.Interface.ISecurityPolicy
-    Private m_SecPolicyVirtuellePerson As Secure.Interface.ISecurityPolicy
-    Private m_SecPolicyBelegung As Secure.Interface.ISecurityPolicy
-    Private m_SecPolicyGKNOE As Secure.Interface.ISecurityPolicy
+    Private m_datasource As TORTERIODataSource
     Private m_SecPolicyPNRExtEdit As Secure.Interface.ISecurityPolicy
     Private m_Header As PlugInLib.ucHeader
     Private m_Pers As DataTable
     Private m_Details As ucDetails
     Private m_pluginmanager As PlugInLib.PlugInManager
 
-    Private m_ImageCache As Dictionary(Of String, Image)
-    Private m_SelectCache As List(Of ISHGBase)
 
-    ''' <summary>
-    ''' This is nullable so that Nothing can mean no key time has been recorded yet, as distinct
-    ''' from any real date.
-    ''' </summary>
-    Private m_lastKeytime As Date?
     Private m_tabpage As TabPage
 
     'Constants für die DocumentAnwendung
@@ -103,37 +52,20 @@ Partial Public Class PersMain
     Public Const ProvidedNameAusweis As String = "PersonaldatenverwaltungAusweis"
     Public Const ProvidedNameVirtuellePerson As String = "PersonaldatenverwaltungVirtuellePerson"
     Public Const ProvidedNameBelegung As String = "Belegungsmanagement"
-    Public Const ProvidedNameGKNOE As String = "PersonaldatenverwaltungGKNOE"
+    Public Const ProvidedNameZALROTIX As String = "PersonaldatenverwaltungGKNOE"
     Public Const ProvidedNamePNRExtEdit As String = "PersonaldatenverwaltungPNRExtEdit"
-    ''' <summary>
-    ''' Sort direction fields start as Ascending, the enum's zero value, until they are first
-    ''' assigned.
-    ''' </summary>
-    Private m_sortEindat As System.ComponentModel.ListSortDirection
-    Private m_sortAusdat As System.ComponentModel.ListSortDirection
-    Private m_sortPensdat As System.ComponentModel.ListSortDirection
-    Private m_sortAbwVon As System.ComponentModel.ListSortDirection
-    Private m_sortAbwBis As System.ComponentModel.ListSortDirection
-    Private m_sortIdent As System.ComponentModel.ListSortDirection
     Private m_dt_dgTitel As DataTable
-    Private m_listPnr As List(Of String)
     ''' <summary>
     ''' Nothing here is a separate state from 0, so checks must test HasValue rather than
     ''' compare to 0.
     ''' </summary>
     Private m_MandantId As Integer?
-    Private m_SecProvider As ISecurityProvider
 
     ''' <summary>
     ''' Shared means one value for every PersMain instance in the process, so an instance that
     ''' writes it changes what all the others read.
     ''' </summary>
     Public Shared SelectedPerstypenValue As Object
-    ''' <summary>
-    ''' Each Guid key can hold only one report window. Adding an existing key throws, and the
-    ''' dictionary is Nothing until it is assigned.
-    ''' </summary>
-    Private m_ReportWindows As Dictionary(Of Guid, ISH.BLL.LROOE.FReports)
 
     Private m_dtTitel As DataTable
 

@@ -69,7 +69,7 @@ Partial Public Class ucDetails
             LoadComboAusweisnr()
 
 
-            With ISH.BLL.Localization.ISHResourceManager.SR
+            With TORTERIO.BLL.Localization.ISHResourceManager.SR
                 lbZugewDienstNr.Text = .GetResource(LocalizationlbTFMSZugewDienstNr)
                 lbZugewDienstBez.Text = .GetResource(LocalizationlbTFMSZugewDienstBez)
                 lbAbwesendBis.Text = .GetResource(LocalizationlbTFMSAbwesendBis)

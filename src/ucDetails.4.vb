@@ -216,7 +216,7 @@ Partial Public Class ucDetails
     End Try
   End Sub
 
-  Public Sub SelectedGraphElementsChanged(Elements As ISHHashArrayList)
+  Public Sub SelectedGraphElementsChanged(Elements As TORTERIOHashArrayList)
 
   End Sub
 
@@ -421,7 +421,7 @@ Partial Public Class ucDetails
 
             If chkBestaetigung.Checked Then
               Dim jahre() As String = {"000000-000-000"}
-              Dim myreports As New ISH.BLL.DRARALIO.FReports(PlugInManager.ReportsPath, "PERSDIREKT", jahre, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ReportSchema, BLL.DRARALIO.EnumReportAusgabe.Logo)
+              Dim myreports As New TORTERIO.BLL.DRARALIO.FReports(PlugInManager.ReportsPath, "PERSDIREKT", jahre, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ReportSchema, BLL.DRARALIO.EnumReportAusgabe.Logo)
               myreports.Filter = BLL.DRARALIO.FReports.FilterScope.NoFilter
               ' The report reads the card id from m_Row, so it must run after the id has been set
               ' above.
@@ -458,7 +458,7 @@ Partial Public Class ucDetails
           ' @AusweisAutoid from m_Row.
           If chkBestaetigung.Checked Then
             Dim jahre() As String = {"000000-000-000"}
-            Dim myreports As New ISH.BLL.DRARALIO.FReports(PlugInManager.ReportsPath, "PERS", jahre, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ReportSchema, BLL.DRARALIO.EnumReportAusgabe.Logo)
+            Dim myreports As New TORTERIO.BLL.DRARALIO.FReports(PlugInManager.ReportsPath, "PERS", jahre, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ReportSchema, BLL.DRARALIO.EnumReportAusgabe.Logo)
             myreports.Filter = BLL.DRARALIO.FReports.FilterScope.NoFilter
             myreports.SQLParameters.Add("@AusweisAutoid", m_Row("Ausweisautoid"))
             myreports.ReportParameters.Add(New Microsoft.Reporting.WinForms.ReportParameter("AusgabeRueckgabe", "Rückgabeschein"))
@@ -496,7 +496,7 @@ Partial Public Class ucDetails
       cmbAusweisnr.ValueMember = "autoid"
       cmbAusweisnr.DisplayMember = "ausweisnr"
       ' The extra entry "Keine Ausgabe" lets the combo show that no card is issued.
-      InsertLeerzeileToDatatable(choices, "autoid", "ausweisnr", "Keine Ausgabe")
+      FMCommon.InsertLeerzeileToDatatable(choices, "autoid", "ausweisnr", "Keine Ausgabe")
       cmbAusweisnr.DataSource = choices
     Catch ex As Exception
       LogHandler.ShowError(GetType(ucDetails), "Fehler beim Laden der Details " & ex.Message, ex)

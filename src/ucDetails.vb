@@ -21,9 +21,9 @@ Partial Public Class ucDetails
     Friend WithEvents tabPersonVirtuell As System.Windows.Forms.TabPage
     Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
     ''' <summary>
-    ''' Like dgErinnerungen, this uses ISH.ISH_DataGridView rather than the plain WinForms grid.
+    ''' Like dgErinnerungen, this uses TORTERIO.TORTERIO_DataGridView rather than the plain WinForms grid.
     ''' </summary>
-    Friend WithEvents dgPersVirtuelleZuweisung As ISH.ISH_DataGridView
+    Friend WithEvents dgPersVirtuelleZuweisung As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents FlowLayoutPanel7 As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents tbPersAuswahl As System.Windows.Forms.TextBox
     Friend WithEvents dtpVirtuelle As System.Windows.Forms.DateTimePicker
@@ -35,7 +35,7 @@ Partial Public Class ucDetails
     Friend WithEvents chkShowAlleVirtuelle As System.Windows.Forms.CheckBox
     Friend WithEvents cmdPersZuVirtueller As System.Windows.Forms.Button
     Friend WithEvents FlowLayoutPanel9 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents DataGridFilterBox2 As ISH.DataGridFilterBox
+    Friend WithEvents DataGridFilterBox2 As TORTERIO.DataGridFilterBox
     Friend WithEvents lbAnzahlZuw As System.Windows.Forms.Label
     Friend WithEvents cmnuVirtuelle As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents cmnuAlle As System.Windows.Forms.ToolStripMenuItem
@@ -103,7 +103,7 @@ Partial Public Class ucDetails
     Public Const LocalizationlbTFMSZugewDienstBez As String = "Personaldatenverwaltung.ucEdit.LabelText$lbTFMSZugewDienstNBez"
 
     ' Dt. PersonenDS
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     ' Mapping von Controls an Bindingsources
 
     'Enable/Disable Eventhandler für das DataSource
