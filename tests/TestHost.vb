@@ -65,12 +65,28 @@ Public MustInherit Class TestHost
         Next
     End Sub
 
+    ''' <summary>Wenn ein Fenster vom Typ T erscheint, bedient es die Aktion (einmal) wie der Benutzer.</summary>
+    Protected Sub BeiDialog(Of T As Form)(aktion As Action(Of T))
+        m_Dialoge.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) aktion(CType(f, T))))
+    End Sub
+    Private ReadOnly m_Dialoge As New List(Of KeyValuePair(Of Type, Action(Of Form)))
+
     Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not f.Visible Then Continue For
+            Dim i = m_Dialoge.FindIndex(Function(d) d.Key.IsInstanceOfType(f))
+            If i >= 0 Then
+                Dim aktion = m_Dialoge(i).Value
+                m_Dialoge.RemoveAt(i)
+                ' Außerhalb des Timer-Ereignisses, damit der Timer in der Aktion weiter Meldungen beantwortet.
+                f.BeginInvoke(aktion, f)
+                Continue For
+            End If
             If Not f.Modal Then Continue For
             Dim buttons = Alle(f).OfType(Of Button).ToList
             If Not buttons.Any(Function(b) {"OK", "Yes", "No"}.Contains(b.Text)) Then Continue For
-            Meldungen.Add(String.Join(" ", Alle(f).OfType(Of Label).Select(Function(l) l.Text)) & f.Text)
+            Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Meldungen.Add(If(text Is Nothing, "", CStr(text.GetValue(f))))
             Dim wahl = If(m_Antworten.Count > 0, m_Antworten.Dequeue, "")
             Dim knopf = If(buttons.FirstOrDefault(Function(x) x.Text = wahl), buttons.FirstOrDefault(Function(x) x.Text = "OK" OrElse x.Text = "Yes"))
             knopf?.PerformClick()
