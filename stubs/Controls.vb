@@ -20,22 +20,14 @@ End Namespace
 
 Namespace Global.TORTERIO
 
-    Public Class TORTERIO_AlternatingRowsDefaultCellStyleDG
+    Public Class TORTERIO_CellStyleDG
         Inherits DataGridViewCellStyle
         Public Property Theme As TORTERIO_Theming.Themes.DefaultTheme
     End Class
-    Public Class TORTERIO_ColumnHeadersDefaultCellStyleDG
-        Inherits DataGridViewCellStyle
-        Public Property Theme As TORTERIO_Theming.Themes.DefaultTheme
-    End Class
-    Public Class TORTERIO_DefaultCellStyleDG
-        Inherits DataGridViewCellStyle
-        Public Property Theme As TORTERIO_Theming.Themes.DefaultTheme
-    End Class
-    Public Class TORTERIO_RowHeadersDefaultCellStyleDG
-        Inherits DataGridViewCellStyle
-        Public Property Theme As TORTERIO_Theming.Themes.DefaultTheme
-    End Class
+    Public Class TORTERIO_AlternatingRowsDefaultCellStyleDG : Inherits TORTERIO_CellStyleDG : End Class
+    Public Class TORTERIO_ColumnHeadersDefaultCellStyleDG : Inherits TORTERIO_CellStyleDG : End Class
+    Public Class TORTERIO_DefaultCellStyleDG : Inherits TORTERIO_CellStyleDG : End Class
+    Public Class TORTERIO_RowHeadersDefaultCellStyleDG : Inherits TORTERIO_CellStyleDG : End Class
 
     Public Class TORTERIO_DataGridView
         Inherits DataGridView
