@@ -73,6 +73,7 @@ Partial Public Class PersMain
             If m_SecPolicyVirtuellePerson.GroupLevel <= PersMain.DOC_WID_ITEMZeugnis Then
                 cmnuVirtuellePersonAdd.Enabled = True
                 cmnuVirtuellePersonAdd.Visible = True
+                cmnuVirtuellePersonEdit.Enabled = True
             Else
                 cmnuVirtuellePersonAdd.Enabled = False
                 cmnuVirtuellePersonAdd.Visible = False

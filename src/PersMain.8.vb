@@ -311,7 +311,8 @@ Partial Public Class PersMain
     End Sub
 
     Private Sub cmnuVirtuellePersonEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuVirtuellePersonEdit.Click
-
+        Dim virtPersonEditForm As New FPersAddVirtuelle(m_datasource, enumStatus.Bearbeiten, CStr(dgPers.SelectedRows(0).Cells("colpnr").Value))
+        If virtPersonEditForm.ShowDialog() = DialogResult.OK Then LoadData()
     End Sub
 
     Private Sub cmnuIdenVirtuelle_Click(sender As Object, e As EventArgs) Handles cmnuIdentVirtuelleUpdate.Click

@@ -68,7 +68,7 @@ Public Class ucZuwVirtuellePerson
             FMCommon.AddDatumColumnToDG(dgPers, "colBis", "Bis", "bis", 90, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft)
             FMCommon.AddTextboxColumnToDG(dgPers, "colNamensbemerkung", "Namensbemerkung", "Namensbemerkung", 100, 100,
                                           DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            FMCommon.AddTextboxColumnToDG(dgPers, "colDSTNRZK", "DSTNRZK ", "DSTNRZK ", 100, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgPers, "colDSTNRZK", "DSTNRZK ", "DSTNRZK", 100, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             FMCommon.AddTextboxColumnToDG(dgPers, "colBELEG_TUERSNR", "Raum Nr", "TUERSNR", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             FMCommon.AddTextboxColumnToDG(dgPers, "colBELEG_RNUTZ", "Raum Nutzung", "NUTZUNG", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             FMCommon.AddTextboxColumnToDG(dgPers, "colBELEG_RTYP", "Raumtyp", "RAUM_TYP", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
@@ -78,7 +78,7 @@ Public Class ucZuwVirtuellePerson
             FMCommon.AddTextboxColumnToDG(dgPers, "colBELEG_ABTNAME", "Bel. Abteilung", "ABT_NAME", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             FMCommon.AddTextboxColumnToDG(dgPers, "colBELEG_ABTNAME_LANG", "Bel. Abteilung lang", "ABT_NAME_LANG", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             FMCommon.AddCheckboxColumnToDG(dgPers, "colCHK", "Inaktiv", "inaktiv", 50,
-                                           DataGridViewAutoSizeColumnsMode.None, True, True, False)
+                                           DataGridViewAutoSizeColumnsMode.None, False, True, False)
             FMCommon.AddDeleteColumnToDG(dgPers)
             ' Details ggf. aus oder einschalten
             For Each c As DataGridViewColumn In dgPers.Columns

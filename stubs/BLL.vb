@@ -223,7 +223,7 @@ Namespace Global.TORTERIO.BLL
 
         ''' <summary>Die der virtuellen Person zugewiesenen Personen mit ihren Daten und Belegung.</summary>
         Public Shared Function GetZuweisungVirtuellePersonAktivInaktiv(ds As TORTERIODataSource, REFPNR As String, mitInaktiven As Boolean) As DataTable
-            Return ds.RunQuery("select v.uid, v.zuwpnr as pnr, rtrim(p.ident) as ident, v.von, v.bis, v.Namensbemerkung, v.inaktiv, p.DSTNRZK, " &
+            Return ds.RunQuery("select v.uid, v.zuwpnr as pnr, v.zuwpnr, rtrim(p.ident) as ident, v.von, v.bis, v.Namensbemerkung, v.inaktiv, p.DSTNRZK, " &
                 "qrr.TUERSNR, qrr.NUTZUNG, rtyp.NAME as RAUM_TYP, lieg.Wirtschaftskoerper as BELEG_Wirtschaftskoerper, obj.bez as BELEG_ObjektName, '' as BELEG_GeschossName, abt.NAME as ABT_NAME, abt.NAME_LANG as ABT_NAME_LANG " &
                 "from T_FMS_PERSON_VIRTUELLE v left join T_FMS_PERSON p on p.pnr = v.zuwpnr " &
                 "left join T_FM_BELEGPERS db on db.PNR = v.zuwpnr left join T_FM_BELEGPERS_RAUM dbr on db.RAUMNR = dbr.RAUMNR and db.VERSION_ID = dbr.VERSION_ID " &
