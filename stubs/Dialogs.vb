@@ -134,6 +134,7 @@ Namespace Global.TORTERIO
 
         Public Sub Save()
             Grid.EndEdit()
+            BindingContext(Data).EndCurrentEdit()
             For Each r As DataRow In Data.Rows.Cast(Of DataRow).Where(Function(x) x.RowState = DataRowState.Modified).ToList
                 Dim up As New BLL.InsertUpateManager(m_ds, m_Table)
                 For Each c As DataColumn In Data.Columns
