@@ -12,12 +12,15 @@ Public Class DBLayerAusweis
   End Function
 
   Private Shared Function SelectAusweise(ds As TORTERIODataSource, where As String, ParamArray params() As System.Data.Common.DbParameter) As DataTable
-    Dim strSQL As String = "select a.autoid, a.ausweisnr, a.anmerkung, a.dienststelle, case when ifnull(a.pnr,'') = '' then a.ident else rtrim(p.ident) end as ident, a.pnr," & vbNewLine
+    Dim strSQL As String = "select a.autoid as aid, a.ausweisnr, a.anmerkung, a.dienststelle, case when isnull(a.pnr,'') = '' then a.ident else rtrim(p.ident) end as ident, a.pnr," & vbNewLine
     strSQL &= "a.gebdat, a.ausdat, a.ausdat as ausgabedatum, a.rueckdat, a.vorRueckDat from T_FMS_PERS_AUSWEIS a" & vbNewLine
     strSQL &= "left join (select pnr, min(ident) as ident from T_FMS_PERSON group by pnr) p on p.pnr = a.pnr " & where & " order by a.ausweisnr"
     Dim dt As DataTable = ds.RunQuery(strSQL, params)
+    ' autoid as Integer: the details combo compares it with its placeholder value -1 (Integer).
+    dt.Columns.Add("autoid", GetType(Integer))
     dt.Columns.Add("zuwpnr", GetType(Boolean))
     For Each dr As DataRow In dt.Rows
+      dr("autoid") = dr("aid")
       dr("zuwpnr") = dr("pnr").ToString <> String.Empty
     Next
     dt.AcceptChanges()
@@ -44,8 +47,10 @@ Public Class DBLayerAusweis
 
   ''' <summary>
   ''' Neu inserts the card and hands the new autoid and the mode Bearbeiten back; Bearbeiten
-  ''' updates the card autoid. With a person assignment the card holds that PNR, otherwise the
-  ''' typed holder. The placeholder "Keine Ausgabe" writes nothing and sets autoid to no card.
+  ''' updates the card autoid. With a person assigned (a PNR; FEditAusweis passes "" in free mode
+  ''' and "-1" when none was picked) the card holds that PNR, otherwise the typed holder. PnrZuw is
+  ''' not read: FEditAusweis keeps it as loaded, not as the mode combo is switched. The
+  ''' placeholder "Keine Ausgabe" writes nothing and sets autoid to no card.
   ''' </summary>
   Public Shared Function InsertUpdateAusweis(ds As TORTERIODataSource, Ausweisnr As String, Anmerkung As String, ByRef Modus As EnumAusweis, PnrZuw As Boolean, ByRef AusweisAutoid As Object,
                                              Dienststelle As String, Name As String, Pnr As String, Gebdat As String, GebdatGesetzt As Boolean, VorRueckGesetzt As Boolean, VorRueckDat As Date) As Boolean
@@ -57,8 +62,8 @@ Public Class DBLayerAusweis
       Dim insup As New InsertUpateManager(ds, "T_FMS_PERS_AUSWEIS")
       insup.AddDataParameter("ausweisnr", Ausweisnr)
       insup.AddDataParameter("anmerkung", Anmerkung)
-      If PnrZuw Then
-        insup.AddDataParameter("pnr", If(Pnr = "-1", Nothing, Pnr))
+      If Pnr <> "" AndAlso Pnr <> "-1" Then
+        insup.AddDataParameter("pnr", Pnr)
         insup.AddDataParameter("ident", Nothing)
       Else
         insup.AddDataParameter("pnr", Nothing)

@@ -147,9 +147,8 @@ Public Class FEditAusweis
     Private Sub LoadComboAusgabe()
         Try
             Dim table As New DataTable
-            ' The columns are added without a type, so they hold strings. The ids are stored as
-            ' "1" and "2", and comparisons against 1 and 2 rely on Visual Basic conversion.
-            table.Columns.Add("ID")
+            ' The ids are integers, so that setting SelectedValue to 1 or 2 finds its row.
+            table.Columns.Add("ID", GetType(Integer))
             table.Columns.Add("Ausgabe")
 
             Dim row As DataRow = table.NewRow()
