@@ -143,6 +143,7 @@ Partial Public Class PersMain
 
     End Sub
     Private Sub ContainerFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+        CloseAllReportWindows()
     End Sub
     Private Sub ActiveProjectChanged(sender As Object, e As ActiveProjectChangedEventArgs)
         CheckDataSource()

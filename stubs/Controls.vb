@@ -40,6 +40,12 @@ Namespace Global.TORTERIO
     Public Class TORTERIO_DataGridView
         Inherits DataGridView
         Public Property Theme As TORTERIO_Theming.Themes.DefaultTheme
+        ''' <summary>Wie das Grid unter .NET: verlässt der Fokus das Grid, geht die bearbeitete Zeile in die
+        ''' Datenquelle (Mono übernimmt sie sonst erst beim Zeilenwechsel).</summary>
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            If DataSource IsNot Nothing AndAlso CurrentRow IsNot Nothing Then BindingContext(DataSource, DataMember).EndCurrentEdit()
+            MyBase.OnValidating(e)
+        End Sub
     End Class
 
     Public Class TORTERIO_LinkColumn

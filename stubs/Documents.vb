@@ -120,9 +120,9 @@ Namespace Global.TORTERIO.PM.Runtime.ClientInterface
     Public Class PMClient
         Public Shared Sub CreateEventAbortExsisting(ds As TORTERIODataSource, Modul As String, Art As String, ID As Integer, t As Termin, userId As Integer)
             AbortEvent(ds, Modul, Art, ID)
-            ds.ExcecuteNonQuery("insert into T_FM_EVENT (MODUL, BEREICH, SCHLUESSEL, DATUM, TITEL, BESCHREIBUNG, ART, EMAIL1) values (@m,@a,@i,@d,@t,@b,@art,@e)",
+            ds.ExcecuteNonQuery("insert into T_FM_EVENT (MODUL, BEREICH, SCHLUESSEL, DATUM, TITEL, BESCHREIBUNG, ART, EMAIL1, EMAIL2) values (@m,@a,@i,@d,@t,@b,@art,@e,@e2)",
                 ds.GetNewParameter("@m", Modul), ds.GetNewParameter("@a", Art), ds.GetNewParameter("@i", ID), ds.GetNewParameter("@d", t.Datum),
-                ds.GetNewParameter("@t", t.Text), ds.GetNewParameter("@b", t.Beschreibung), ds.GetNewParameter("@art", t.Art), ds.GetNewParameter("@e", t.Email1))
+                ds.GetNewParameter("@t", t.Text), ds.GetNewParameter("@b", t.Beschreibung), ds.GetNewParameter("@art", t.Art), ds.GetNewParameter("@e", t.Email1), ds.GetNewParameter("@e2", t.Email2))
         End Sub
         Public Shared Sub AbortEvent(ds As TORTERIODataSource, Modul As String, Art As String, ID As Integer)
             ds.ExcecuteNonQuery("delete from T_FM_EVENT where MODUL=@m and BEREICH=@a and SCHLUESSEL=@i", ds.GetNewParameter("@m", Modul), ds.GetNewParameter("@a", Art), ds.GetNewParameter("@i", ID))
