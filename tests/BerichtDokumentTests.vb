@@ -3,11 +3,6 @@
 Public Class BerichtDokumentTests
     Inherits TestHost
 
-    Public Sub New()
-        ' Berichtsfenster, die ein früherer Test offen ließ, zählen nicht mit.
-        Berichte().ForEach(Sub(f) f.Close())
-    End Sub
-
     ''' <summary>Klickt eine Zelle des Grids wie der Benutzer (CellClick und CellContentClick).</summary>
     Private Shared Sub ZelleKlick(dg As DataGridView, spalte As String, zeile As Integer)
         dg.Focus()

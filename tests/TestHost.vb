@@ -109,6 +109,9 @@ Public MustInherit Class TestHost
         m_Timer.Stop()
         Container?.Close()
         Container?.Dispose()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            f.Close()
+        Next
         m_Gesetzt.ForEach(Sub(k) TORTERIO.PropertyService.Set(k, Nothing))
     End Sub
 End Class
