@@ -52,14 +52,9 @@ Namespace Global.TORTERIO
     ''' <summary>Werte, die Module untereinander austauschen; das Setzen löst SessionValueChanged aus.</summary>
     Public Class SessionService
         Public Shared Event SessionValueChanged As EventHandler(Of SessionValueChangedEventArgs)
-        Private Shared ReadOnly m_Values As New Dictionary(Of String, Object)
         Public Shared Sub SetValue(key As String, value As Object)
-            m_Values(key) = value
             RaiseEvent SessionValueChanged(Nothing, New SessionValueChangedEventArgs With {.Key = key, .NewValue = value})
         End Sub
-        Public Shared Function GetValue(key As String) As Object
-            Return If(m_Values.ContainsKey(key), m_Values(key), Nothing)
-        End Function
     End Class
 
     ''' <summary>Daten einer gezogenen Personenzeile (Text).</summary>
