@@ -97,7 +97,7 @@ Namespace Global.TORTERIO.BLL
     ''' <summary>Liste der Rohrpost-Adressen der Datenbank.</summary>
     Public Class FRohrpost
         Inherits Form
-        Public ReadOnly Property Grid As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True}
+        Public ReadOnly Property Grid As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False}
         Public Sub New(ds As TORTERIODataSource)
             Text = "Rohrpost-Adressen"
             Size = New Size(400, 400)
