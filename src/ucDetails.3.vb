@@ -144,6 +144,7 @@ Partial Public Class ucDetails
                         m_BoundControls.Add(c.Tag.ToString.ToLower, c)
                         AddHandler c.Validating, AddressOf txt_Validating
                         AddHandler c.TextChanged, AddressOf txt_TextChanged
+                        If TypeOf c Is DateTimePicker Then AddHandler CType(c, DateTimePicker).ValueChanged, AddressOf txt_TextChanged
 
                     End If
 

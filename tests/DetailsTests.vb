@@ -98,12 +98,13 @@ Public Class DetailsTests
         d.cmbAkadK.SelectedIndex = d.cmbAkadK.FindStringExact("Dr.")
         d.cmbAkadK2.SelectedIndex = d.cmbAkadK2.FindStringExact("Mag.")
         d.dtpAus.Checked = False
+        d.dtpEin.Value = New Date(2021, 3, 4)
         d.TextBox5.Text = "eva@example.org"
         d.tbExtPNR.Text = "E-1"
         d.tbExtPNR.Modified = True
         Klick(d.cmdSave1)
         Assert.Contains("Speichern erfolgreich", Meldungen)
-        Assert.Equal("Dr. Huber-Meier Eva Mag.|Huber-Meier|Dr.|Doktor|Mag.|01.02.2020||E-1", Wert("select ident || '|' || fnam || '|' || akgrk || '|' || akgrl || '|' || akgr2k || '|' || eindat || '|' || ausdat || '|' || PNRExtern from T_FMS_PERSON"))
+        Assert.Equal("Dr. Huber-Meier Eva Mag.|Huber-Meier|Dr.|Doktor|Mag.|04.03.2021||E-1", Wert("select ident || '|' || fnam || '|' || akgrk || '|' || akgrl || '|' || akgr2k || '|' || eindat || '|' || ausdat || '|' || PNRExtern from T_FMS_PERSON"))
         Assert.Equal("eva@example.org", Wert("select Email from T_telvz_vwMitarbeiterErw where id='0000001'"))
         Assert.Equal(1L, Wert("select count(*) from T_FMS_PERSON_EXTENDED where pnr='0000001'"))
         Assert.Equal("Dr. Huber-Meier Eva Mag.", Main.dgPers.Rows(0).Cells("colident").Value)
