@@ -160,7 +160,7 @@ Partial Public Class ucDetails
           ElseIf dr("perstype") = 11000 Or dr("perstype") = 11500 Then
             ' Types 11000 and 11500 see only the virtual tab. The other pages are kept in
             ' HiddenPage until a different type is selected.
-            For Each _Page As TabPage In tabMain.TabPages
+            For Each _Page As TabPage In tabMain.TabPages.Cast(Of TabPage).ToList
               If _Page.Name <> "tabVirtuelle" Then
                 HiddenPage.Add(_Page)
                 tabMain.TabPages.Remove(_Page)

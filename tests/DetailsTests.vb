@@ -83,7 +83,11 @@ Public Class DetailsTests
         Assert.Equal({"tabVirtuelle"}, d.tabMain.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray)
         Waehle("0000001")
         Assert.True(d.tabMain.Enabled)
-        Assert.Contains(d.tpOverview, d.tabMain.TabPages.Cast(Of TabPage))
+        Assert.Same(d.tpOverview, d.tabMain.SelectedTab)
+        Waehle("5000001")
+        Assert.Equal({"tabVirtuelle"}, d.tabMain.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray)
+        Waehle("0000001")
+        Assert.Same(d.tpOverview, d.tabMain.SelectedTab)
         Assert.False(d.tabMain.TabPages.Contains(d.tabVirtuelle))
         Assert.Equal("", Fehlerprotokoll())
     End Sub
