@@ -125,7 +125,8 @@ Public Class PersonTests
                                        ueberZiel = True
                                    End Sub
         AddHandler ziel.DragDrop, Sub(o, e) angekommen = e.Data.GetData(DataFormats.UnicodeText)
-        AddHandler Main.dgPers.QueryContinueDrag, Sub(o, e) If ueberZiel Then e.Action = DragAction.Drop
+        Dim ende = Now.AddSeconds(10)
+        AddHandler Main.dgPers.QueryContinueDrag, Sub(o, e) If ueberZiel Then e.Action = DragAction.Drop Else If Now > ende Then e.Action = DragAction.Cancel
         ziel.Show()
         Dim bewegen As New Threading.Thread(Sub()
                                                 Threading.Thread.Sleep(300)

@@ -16,6 +16,13 @@ Public MustInherit Class TestHost
     Private ReadOnly m_Antworten As New Queue(Of String)
     Private WithEvents m_Timer As New Timer With {.Interval = 50}
 
+    Shared Sub New()
+        ' Mono's file dialogs remember their last folder in ~/.mono/mwf_config; a folder of an earlier,
+        ' since deleted checkout makes the next dialog hang, so each test run starts without it.
+        Dim mwf = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono", "mwf_config")
+        If File.Exists(mwf) Then File.Delete(mwf)
+    End Sub
+
     Protected Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-AT")
         Directory.CreateDirectory(Folder)
