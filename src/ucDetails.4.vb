@@ -69,6 +69,7 @@ Partial Public Class ucDetails
               ' further down.
               If IsDBNull(dr(c.ColumnName)) AndAlso CType(ctrl, Control) IsNot cmbGeschlecht Then
                 ctrl.Text = ""
+                If TypeOf ctrl Is DateTimePicker Then CType(ctrl, DateTimePicker).Checked = False
               ElseIf m_ListOfDtCol.Contains(c.ColumnName.ToLower) Then
                 ' A date made only of blanks counts as no date. The picker then shows the current
                 ' time but stays unchecked, and the Checked flags are passed to UpdatePerson.

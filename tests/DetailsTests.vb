@@ -57,6 +57,8 @@ Public Class DetailsTests
         Assert.Equal("Abwesend von", d.lbAbwesendVon.Text)
         Assert.False(d.cmbPerstyp.Visible)
         Assert.False(d.tabMain.TabPages.Contains(d.tabVirtuelle))
+        Waehle("0000001")
+        Assert.False(d.dtpEin.Checked)
         Assert.Equal("", Fehlerprotokoll())
     End Sub
 
