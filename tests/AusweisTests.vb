@@ -15,10 +15,6 @@ Public Class AusweisTests
         Return Main.dgAusweis.Rows.Cast(Of DataGridViewRow).First(Function(r) CType(r.DataBoundItem, DataRowView)("ausweisnr").ToString = nr)
     End Function
 
-    Private Sub ZelleKlicken(dg As DataGridView, spalte As String, zeile As Integer)
-        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dg, {New DataGridViewCellEventArgs(dg.Columns(spalte).Index, zeile)})
-    End Sub
-
     Private Function Berichte() As List(Of TORTERIO.BLL.DRARALIO.FReports)
         Return Application.OpenForms.OfType(Of TORTERIO.BLL.DRARALIO.FReports).ToList
     End Function
@@ -28,10 +24,6 @@ Public Class AusweisTests
         Main.dgPers.ClearSelection()
         Main.dgPers.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colpnr").Value = pnr).Selected = True
     End Sub
-
-    Private Function Details() As ucDetails
-        Return Alle(Main).OfType(Of ucDetails).First
-    End Function
 
     Private Shared ReadOnly Heute As String = Today.ToString("dd.MM.yyyy")
 
@@ -92,7 +84,7 @@ Public Class AusweisTests
                 f.dtpRueckgabe.Value = Today.AddDays(-1)
                 f.cmdSave.PerformClick()
             End Sub)
-        ZelleKlicken(Main.dgAusweis, "colRueckgabe", Listenzeile("A-100").Index)
+        ZelleKlick(Main.dgAusweis, "colRueckgabe", Listenzeile("A-100").Index)
         Assert.Equal({"Wollen Sie den Ausweis zurückgeben?", "Rückgabedatum gespeichert"}, Meldungen.ToArray)
         zeile = CType(Listenzeile("A-100").DataBoundItem, DataRowView)
         Assert.False(CBool(zeile("zuwpnr")))
@@ -185,7 +177,7 @@ Public Class AusweisTests
                 f.cmdSave.PerformClick()
                 f.cmdCancel.PerformClick()
             End Sub)
-        ZelleKlicken(Main.dgAusweis, "colEdit", Listenzeile("F-1").Index)
+        ZelleKlick(Main.dgAusweis, "colEdit", Listenzeile("F-1").Index)
         Dim karteF = Karte("F-1")
         Assert.True(IsDBNull(karteF("pnr")) AndAlso IsDBNull(karteF("vorRueckDat")))
         Assert.Equal({"Gast Gerda", "Empfang", "15.03.1980"}, {karteF("ident"), karteF("dienststelle"), karteF("gebdat")})

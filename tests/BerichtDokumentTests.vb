@@ -3,15 +3,6 @@
 Public Class BerichtDokumentTests
     Inherits TestHost
 
-    ''' <summary>Klickt eine Zelle des Grids wie der Benutzer (CellClick und CellContentClick).</summary>
-    Private Shared Sub ZelleKlick(dg As DataGridView, spalte As String, zeile As Integer)
-        dg.Focus()
-        Dim e As New DataGridViewCellEventArgs(dg.Columns(spalte).Index, zeile)
-        For Each m In {"OnCellClick", "OnCellContentClick"}
-            GetType(DataGridView).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dg, {e})
-        Next
-    End Sub
-
     Private Function Zeile(pnr As String) As Integer
         Return Main.dgPers.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colpnr").Value) = pnr).Index
     End Function
@@ -27,7 +18,7 @@ Public Class BerichtDokumentTests
     End Function
 
     ''' <summary>Wählt die erste Person der Liste wie der Benutzer und zeigt ihre Erinnerungen.</summary>
-    Private Function Details() As ucDetails
+    Private Function DetailsMitErinnerungen() As ucDetails
         Main.dgPers.ClearSelection()
         Main.dgPers.CurrentCell = Main.dgPers.Rows(0).Cells("colident")
         Main.dgPers.Rows(0).Selected = True
@@ -164,7 +155,7 @@ Public Class BerichtDokumentTests
         Ds.ExcecuteNonQuery("insert into T_telvz_vwMitarbeiterErw (id, Email) values ('0000001', 'eva@x.at')")
         Setze("RKVView.Personaldatenverwaltung.MitarbeiterDokPfad", IO.Path.Combine(Folder, "Dok"))
         Starte()
-        Dim d = Details()
+        Dim d = DetailsMitErinnerungen()
         NeueErinnerung(d, "Vertrag verlängern", "Vertrag", New Date(2099, 3, 1))
         Dim g = d.dgErinnerungen
         Assert.Equal(1, g.RowCount)
@@ -205,7 +196,7 @@ Public Class BerichtDokumentTests
         Person("0000003", "Neu", "Nora", 10)
         Ds.ExcecuteNonQuery("insert into T_telvz_vwMitarbeiterErw (id, Email) values ('0000001', 'eva@x.at'), ('0000002', 'max@x.at'), ('0000003', 'nora@x.at')")
         Starte()
-        Dim d = Details()
+        Dim d = DetailsMitErinnerungen()
         NeueErinnerung(d, "Vertrag prüfen", "Vertrag", New Date(2099, 3, 1))
         BeiDialog(Of TORTERIO.BLL.Persons.PersonSelector)(Sub(f)
                                                                 For Each r As DataGridViewRow In f.Grid.Rows
@@ -222,7 +213,7 @@ Public Class BerichtDokumentTests
         ' Beim nächsten Laden stehen die E-Mails wieder in der Liste, die Auswahl zeigt die Personen gewählt.
         Container.Close()
         Starte()
-        d = Details()
+        d = DetailsMitErinnerungen()
         Assert.Equal("max@x.at;nora@x.at", d.dgErinnerungen.Rows(0).Cells("colZusaetzlicheEmail").Value)
         Dim gewaehlt As Integer
         BeiDialog(Of TORTERIO.BLL.Persons.PersonSelector)(Sub(f)
@@ -244,7 +235,7 @@ Public Class BerichtDokumentTests
         ein("Schulung", "01.06.2099", 0)
         ein("Schulung", "01.07.2099", 1)
         Starte()
-        Dim d = Details()
+        Dim d = DetailsMitErinnerungen()
         Dim liste = Function() String.Join(",", d.dgErinnerungen.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("colArt").Value & " " & r.Cells("colErinnerung").Value))
         Assert.Equal("Vertrag 01.01.2000,Vertrag 01.01.2099,Schulung 01.06.2099", liste())
         d.cbFilterArt.Text = "Vertrag"
@@ -260,7 +251,7 @@ Public Class BerichtDokumentTests
     Public Sub Erinnerung_braucht_Beschreibung_Art_und_Datum()
         Person("0000001", "Huber", "Eva", 10)
         Starte()
-        Dim d = Details()
+        Dim d = DetailsMitErinnerungen()
         NeueErinnerung(d, "", "Vertrag", New Date(2099, 3, 1))
         NeueErinnerung(d, "Vertrag prüfen", "", New Date(2099, 3, 1))
         Assert.Equal(2, Meldungen.Where(Function(m) m = "Beschreibung und Art muss ausgfüllt werden!").Count)
@@ -277,7 +268,7 @@ Public Class BerichtDokumentTests
     Public Sub Erinnerungsbericht_der_Person()
         Person("0000001", "Huber", "Eva", 10)
         Starte()
-        Klick(Details().cmdPrintErinnerung)
+        Klick(DetailsMitErinnerungen().cmdPrintErinnerung)
         Dim b = Berichte().Single
         Assert.Equal("Erinnerungen", b.SelectedReport)
         Assert.Equal("0000001", b.SQLParameters("@pnr"))

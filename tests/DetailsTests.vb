@@ -3,16 +3,6 @@
 Public Class DetailsTests
     Inherits TestHost
 
-    Private ReadOnly Property Details As ucDetails
-        Get
-            Return Alle(Main).OfType(Of ucDetails).First
-        End Get
-    End Property
-
-    Private Function Wert(sql As String) As Object
-        Return Ds.GetValue(sql)
-    End Function
-
     ''' <summary>Wählt die Zeile der PNR in der Liste wie ein Klick des Benutzers.</summary>
     Private Sub Waehle(pnr As String)
         Dim row = Main.dgPers.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colpnr").Value = pnr)

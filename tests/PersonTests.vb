@@ -3,15 +3,6 @@
 Public Class PersonTests
     Inherits TestHost
 
-    Private Function Wert(sql As String) As Object
-        Return Ds.GetValue(sql)
-    End Function
-
-    Private Shared Sub ZellKlick(dg As DataGridView, spalte As String, zeile As Integer, Optional inhalt As Boolean = False)
-        Dim m = GetType(DataGridView).GetMethod(If(inhalt, "OnCellContentClick", "OnCellClick"), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        m.Invoke(dg, {New DataGridViewCellEventArgs(dg.Columns(spalte).Index, zeile)})
-    End Sub
-
     Private Function ZeileVon(pnr As String) As Integer
         Return Main.dgPers.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colpnr").Value = pnr).Index
     End Function
@@ -75,9 +66,9 @@ Public Class PersonTests
         Person("0000002", "Muster", "Max", 10)
         Starte()
         Antworte("No")
-        ZellKlick(Main.dgPers, "colDelete", ZeileVon("0000001"))
+        ZelleKlick(Main.dgPers, "colDelete", ZeileVon("0000001"))
         Assert.Equal(2, Zeilen().Count)
-        ZellKlick(Main.dgPers, "colDelete", ZeileVon("0000001"))
+        ZelleKlick(Main.dgPers, "colDelete", ZeileVon("0000001"))
         Assert.Equal({"0000002"}, Zeilen().Select(Function(r) r("pnr").ToString).ToArray)
         Assert.Equal(1L, Wert("select count(*) from T_FMS_PERSON"))
         Assert.Contains("Löschen erfolgreich.", Meldungen)
@@ -92,7 +83,7 @@ Public Class PersonTests
         Starte()
         Main.cmbPerstypen.SelectedValue = -1
         For Each pnr In {"1000001", "1000002", "5000002"}
-            ZellKlick(Main.dgPers, "colDelete", ZeileVon(pnr))
+            ZelleKlick(Main.dgPers, "colDelete", ZeileVon(pnr))
         Next
         Assert.Equal(4L, Wert("select count(*) from T_FMS_PERSON"))
         Assert.Contains("können nicht im Personalmanagement gelöscht werden", Meldungen(0))
@@ -100,10 +91,10 @@ Public Class PersonTests
         Assert.Contains("Virtuelle Personen autom. Anlage", Meldungen(2))
 
         Main.chkAusgetretene.Checked = False
-        ZellKlick(Main.dgPers, "colDelete", ZeileVon("5000001"))
+        ZelleKlick(Main.dgPers, "colDelete", ZeileVon("5000001"))
         Assert.Equal(Today.ToString("dd.MM.yyyy"), Wert("select ausdat from T_FMS_PERSON where pnr='5000001'"))
         Assert.Contains("erfolgreich auf ausgetreten gesetzt", Meldungen(4))
-        ZellKlick(Main.dgPers, "colDelete", ZeileVon("5000001"))
+        ZelleKlick(Main.dgPers, "colDelete", ZeileVon("5000001"))
         Assert.Contains("bereits auf ausgetreten gesetzt", Meldungen(5))
         Assert.Equal(4L, Wert("select count(*) from T_FMS_PERSON"))
     End Sub
@@ -189,7 +180,7 @@ Public Class PersonTests
         Main.cmdSaveTitel.PerformClick()
         Assert.Equal("Doktor", Wert("select newvalue from T_FMS_PERSON_TITEL_TO_LIEGID where liegid='100001'"))
 
-        ZellKlick(Main.dgTitelNeu, "colDelete", 0, True)
+        ZelleKlick(Main.dgTitelNeu, "colDelete", 0)
         Assert.Equal(1L, Wert("select count(*) from T_FMS_PERSON_TITEL_TO_LIEGID"))
         Assert.Equal(0, Main.dgTitelNeu.Rows.Count)
         Assert.Equal("", Fehlerprotokoll())

@@ -104,6 +104,23 @@ Public MustInherit Class TestHost
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Alle(x)))
     End Function
 
+    ''' <summary>Klickt eine Zelle wie der Benutzer (CellClick und CellContentClick).</summary>
+    Protected Shared Sub ZelleKlick(dg As DataGridView, spalte As String, zeile As Integer)
+        dg.Focus()
+        Dim e As New DataGridViewCellEventArgs(dg.Columns(spalte).Index, zeile)
+        For Each m In {"OnCellClick", "OnCellContentClick"}
+            GetType(DataGridView).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dg, {e})
+        Next
+    End Sub
+
+    Protected Function Wert(sql As String) As Object
+        Return Ds.GetValue(sql)
+    End Function
+
+    Protected Function Details() As ucDetails
+        Return Alle(Main).OfType(Of ucDetails).First
+    End Function
+
     Protected Function Fehlerprotokoll() As String
         Return If(File.Exists(TORTERIO.LogHandler.LogFile), File.ReadAllText(TORTERIO.LogHandler.LogFile), "")
     End Function

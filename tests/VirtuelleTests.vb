@@ -14,7 +14,7 @@ Public Class VirtuelleTests
             Ds.GetNewParameter("@v", If(von.HasValue, CObj(von.Value), Nothing)), Ds.GetNewParameter("@b", If(bis.HasValue, CObj(bis.Value), Nothing)), Ds.GetNewParameter("@i", inaktiv))
     End Sub
 
-    Private Function Wert(sql As String) As String
+    Private Shadows Function Wert(sql As String) As String
         Return Convert.ToString(Ds.GetValue(sql))
     End Function
 
@@ -33,10 +33,6 @@ Public Class VirtuelleTests
         CType(s.AcceptButton, Button).PerformClick()
     End Sub
 
-    Private Shared Sub ZellKlick(dg As DataGridView, spalte As String, zeile As Integer)
-        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dg, {New DataGridViewCellEventArgs(dg.Columns(spalte).Index, zeile)})
-    End Sub
-
     ''' <summary>Bearbeitet eine Zelle wie der Benutzer (Text oder Häkchen) und verlässt die Zeile.</summary>
     Private Shared Sub Bearbeite(dg As DataGridView, zeile As Integer, spalte As String, wert As Object)
         dg.CurrentCell = dg.Rows(zeile).Cells(spalte)
@@ -53,7 +49,7 @@ Public Class VirtuelleTests
     End Sub
 
     ''' <summary>Wählt die Person in der Liste (Typfilter wie nötig) und gibt die Details zurück.</summary>
-    Private Function Details(pnr As String, typ As Integer) As ucDetails
+    Private Overloads Function Details(pnr As String, typ As Integer) As ucDetails
         Main.cmbPerstypen.SelectedValue = typ
         FMCommon.SucheZeileUndMarkiere(Main.dgPers, pnr, "")
         Application.DoEvents()
@@ -164,7 +160,7 @@ Public Class VirtuelleTests
         uc.chkShowInaktive.Checked = True
         Assert.Equal(3, uc.dgPers.Rows.Count)
 
-        ZellKlick(uc.dgPers, "colDelete", uc.dgPers.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colpnr").Value = "0000003").Index)
+        ZelleKlick(uc.dgPers, "colDelete", uc.dgPers.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colpnr").Value = "0000003").Index)
         Assert.DoesNotContain("0000003", Zuweisungen())
         Assert.Equal("Portier", Wert("select ident from T_FMS_PERSON where pnr='5000001'"))
         BeiDialog(Of FBericht)(Sub(f)
@@ -205,7 +201,7 @@ Public Class VirtuelleTests
         d.cmnuUmkehr.PerformClick()
         Assert.All(d.dgPersVirtuelleZuweisung.Rows.Cast(Of DataGridViewRow), Sub(r) Assert.True(CBool(r.Cells("colCHK").Value)))
 
-        ZellKlick(d.dgPersVirtuelleZuweisung, "colDelete", d.dgPersVirtuelleZuweisung.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colBezeichnung").Value.ToString.StartsWith("Kassa")).Index)
+        ZelleKlick(d.dgPersVirtuelleZuweisung, "colDelete", d.dgPersVirtuelleZuweisung.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colBezeichnung").Value.ToString.StartsWith("Kassa")).Index)
         Assert.Equal(2, d.dgPersVirtuelleZuweisung.Rows.Count)
         Assert.Equal("Kassa", Wert("select ident from T_FMS_PERSON where pnr='5000003'"))
         Assert.Equal("", Fehlerprotokoll())
