@@ -12,15 +12,12 @@ Public Class DBLayerAusweis
   End Function
 
   Private Shared Function SelectAusweise(ds As TORTERIODataSource, where As String, ParamArray params() As System.Data.Common.DbParameter) As DataTable
-    Dim strSQL As String = "select a.autoid as aid, a.ausweisnr, a.anmerkung, a.dienststelle, case when isnull(a.pnr,'') = '' then a.ident else rtrim(p.ident) end as ident, a.pnr," & vbNewLine
+    Dim strSQL As String = "select a.autoid, a.ausweisnr, a.anmerkung, a.dienststelle, case when isnull(a.pnr,'') = '' then a.ident else rtrim(p.ident) end as ident, a.pnr," & vbNewLine
     strSQL &= "a.gebdat, a.ausdat, a.ausdat as ausgabedatum, a.rueckdat, a.vorRueckDat from T_FMS_PERS_AUSWEIS a" & vbNewLine
     strSQL &= "left join (select pnr, min(ident) as ident from T_FMS_PERSON group by pnr) p on p.pnr = a.pnr " & where & " order by a.ausweisnr"
     Dim dt As DataTable = ds.RunQuery(strSQL, params)
-    ' autoid as Integer: the details combo compares it with its placeholder value -1 (Integer).
-    dt.Columns.Add("autoid", GetType(Integer))
     dt.Columns.Add("zuwpnr", GetType(Boolean))
     For Each dr As DataRow In dt.Rows
-      dr("autoid") = dr("aid")
       dr("zuwpnr") = dr("pnr").ToString <> String.Empty
     Next
     dt.AcceptChanges()

@@ -79,6 +79,8 @@ Namespace Global.TORTERIO.XMLStructure
                     Dim t As Type
                     If r.GetDataTypeName(i) <> "" Then
                         t = r.GetFieldType(i)
+                        ' Key columns ("integer primary key") are int identity columns on SQL Server.
+                        If t Is GetType(Long) AndAlso r.GetDataTypeName(i).Equals("integer", StringComparison.OrdinalIgnoreCase) Then t = GetType(Integer)
                     Else
                         ' Expression column: the type of its values (Long as Integer when all fit), String when none or mixed.
                         Dim ts = rows.Where(Function(x) Not IsDBNull(x(i))).Select(Function(x) x(i).GetType()).Distinct().ToList()
