@@ -15,10 +15,6 @@ Public Class AusweisTests
         Return Main.dgAusweis.Rows.Cast(Of DataGridViewRow).First(Function(r) CType(r.DataBoundItem, DataRowView)("ausweisnr").ToString = nr)
     End Function
 
-    Private Function Berichte() As List(Of TORTERIO.BLL.DRARALIO.FReports)
-        Return Application.OpenForms.OfType(Of TORTERIO.BLL.DRARALIO.FReports).ToList
-    End Function
-
     ''' <summary>Wählt die Person in der Liste, wie ein Klick auf ihre Zeile.</summary>
     Private Sub Waehle(pnr As String)
         Main.dgPers.ClearSelection()

@@ -7,10 +7,6 @@ Public Class BerichtDokumentTests
         Return Main.dgPers.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colpnr").Value) = pnr).Index
     End Function
 
-    Private Shared Function Berichte() As List(Of TORTERIO.BLL.DRARALIO.FReports)
-        Return Application.OpenForms.OfType(Of TORTERIO.BLL.DRARALIO.FReports).ToList
-    End Function
-
     Private Function Datei(name As String) As String
         Dim f = IO.Path.Combine(Folder, name)
         IO.File.WriteAllText(f, "Inhalt")

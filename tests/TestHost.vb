@@ -121,6 +121,11 @@ Public MustInherit Class TestHost
         Return Alle(Main).OfType(Of ucDetails).First
     End Function
 
+    ''' <summary>Die offenen Berichtsfenster.</summary>
+    Protected Shared Function Berichte() As List(Of TORTERIO.BLL.DRARALIO.FReports)
+        Return Application.OpenForms.OfType(Of TORTERIO.BLL.DRARALIO.FReports).ToList
+    End Function
+
     Protected Function Fehlerprotokoll() As String
         Return If(File.Exists(TORTERIO.LogHandler.LogFile), File.ReadAllText(TORTERIO.LogHandler.LogFile), "")
     End Function
