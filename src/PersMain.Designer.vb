@@ -837,7 +837,7 @@ Partial Class PersMain
         Me.cmbAbteilung.FormattingEnabled = True
         Me.cmbAbteilung.Location = New System.Drawing.Point(308, 3)
         Me.cmbAbteilung.Name = "cmbAbteilung"
-        Me.cmbAbteilung.Size = New System.Drawing.Size(254, 21)
+        Me.cmbAbteilung.Size = New System.Drawing.Size(200, 21)
         Me.cmbAbteilung.TabIndex = 21
         '
         'FlowLayoutPanel2

@@ -77,6 +77,7 @@ Partial Public Class ucDetails
                   Dim dtp As DateTimePicker = ctrl
 
                   dtp.Value = ConvertFMSPersonDate(dr(c.ColumnName))
+                  dtp.Checked = True
                   ' Only these three pickers are enabled when a value is present. All other date
                   ' pickers keep their current enabled state.
                   If c.ColumnName = "gebdat" OrElse c.ColumnName = "ausgabedatum" OrElse c.ColumnName = "rueckgabedatum" Then
@@ -188,6 +189,7 @@ Partial Public Class ucDetails
               HiddenPage.Clear()
             End If
           End If
+          tabMain.SelectedTab.Show()
           ' m_Row is assigned only after all controls are filled, so the prompt at the top of the
           ' next call checks this row.
           m_Row = dr

@@ -60,34 +60,36 @@ Public Class DetailsTests
         Person("0000002", "Muster", "Max", 10)
         Starte()
         Dim d = Details
-        Waehle("0000001")
-        d.TextBox1.Text = "Evelyn"
-        Waehle("0000002")
-        Assert.Contains(Meldungen, Function(m) m.Contains("noch nicht gespeichert"))
-        Assert.Equal("Huber Evelyn", Wert("select ident from T_FMS_PERSON where pnr='0000001'"))
-        Assert.Equal("Max", d.TextBox1.Text)
+        Main.cmbPerstypen.SelectedValue = 11000
+        Waehle("5000001")
+        Assert.Equal({"tabVirtuelle"}, d.tabMain.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray)
+        Assert.True(d.tabVirtuelle.Visible)
 
         Main.cmbPerstypen.SelectedValue = -1
         Waehle("1000001")
         Assert.False(d.tabMain.Enabled)
         Assert.True(d.cmbPerstyp.Visible)
-        Waehle("5000001")
-        Assert.Equal({"tabVirtuelle"}, d.tabMain.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray)
         Waehle("0000001")
         Assert.True(d.tabMain.Enabled)
         Assert.Same(d.tpOverview, d.tabMain.SelectedTab)
+        Assert.True(d.tpOverview.Visible)
+        Assert.False(d.tabMain.TabPages.Contains(d.tabVirtuelle))
+        d.TextBox1.Text = "Evelyn"
+        Waehle("0000002")
+        Assert.Contains(Meldungen, Function(m) m.Contains("noch nicht gespeichert"))
+        Assert.Equal("Huber Evelyn", Wert("select ident from T_FMS_PERSON where pnr='0000001'"))
+        Assert.Equal("Max", d.TextBox1.Text)
         Waehle("5000001")
         Assert.Equal({"tabVirtuelle"}, d.tabMain.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray)
-        Waehle("0000001")
-        Assert.Same(d.tpOverview, d.tabMain.SelectedTab)
-        Assert.False(d.tabMain.TabPages.Contains(d.tabVirtuelle))
         Assert.Equal("", Fehlerprotokoll())
     End Sub
 
     <Fact>
     Public Sub Speichern_schreibt_Person_Kontakt_und_Zusatzdaten()
-        Person("0000001", "Huber", "Eva", 10, "EINDAT=01.02.2020", "AUSDAT=01.01.2030")
+        Person("0000001", "Huber", "Eva", 10, "EINDAT=01.02.2020", "AUSDAT=01.01.2030", "gebdat=03.04.1980")
+        Person("0000002", "Ohne", "Datum", 10)
         Starte()
+        Waehle("0000002")
         Waehle("0000001")
         Dim d = Details
         d.TextBox2.Text = "Huber-Meier"
@@ -100,7 +102,7 @@ Public Class DetailsTests
         d.tbExtPNR.Modified = True
         Klick(d.cmdSave1)
         Assert.Contains("Speichern erfolgreich", Meldungen)
-        Assert.Equal("Dr. Huber-Meier Eva Mag.|Huber-Meier|Dr.|Doktor|Mag.|04.03.2021||E-1", Wert("select ident || '|' || fnam || '|' || akgrk || '|' || akgrl || '|' || akgr2k || '|' || eindat || '|' || ausdat || '|' || PNRExtern from T_FMS_PERSON"))
+        Assert.Equal("Dr. Huber-Meier Eva Mag.|Huber-Meier|Dr.|Doktor|Mag.|04.03.2021||03.04.1980|E-1", Wert("select ident || '|' || fnam || '|' || akgrk || '|' || akgrl || '|' || akgr2k || '|' || eindat || '|' || ausdat || '|' || gebdat || '|' || PNRExtern from T_FMS_PERSON where pnr='0000001'"))
         Assert.Equal("eva@example.org", Wert("select Email from T_telvz_vwMitarbeiterErw where id='0000001'"))
         Assert.Equal(1L, Wert("select count(*) from T_FMS_PERSON_EXTENDED where pnr='0000001'"))
         Assert.Equal("Dr. Huber-Meier Eva Mag.", Main.dgPers.Rows(0).Cells("colident").Value)

@@ -30,6 +30,7 @@ Public Class MainListTests
         Setze("Benutzer.MandantId", "")
         Starte()
         Assert.Equal("0000001,0000002", Pnrs())
+        Assert.True(Main.FlowLayoutPanel1.ClientRectangle.Contains(Main.cmbAbteilung.Bounds))
         Main.cmbAbteilung.SelectedIndex = Main.cmbAbteilung.FindStringExact("HR")
         Assert.Equal("0000002", Pnrs())
         Main.cmbAbteilung.SelectedIndex = 0
