@@ -45,9 +45,10 @@ Public Class DBLayerAusweis
   ''' <summary>
   ''' Neu inserts the card and hands the new autoid and the mode Bearbeiten back; Bearbeiten
   ''' updates the card autoid. With a person assigned (a PNR; FEditAusweis passes "" in free mode
-  ''' and "-1" when none was picked) the card holds that PNR, otherwise the typed holder. PnrZuw is
-  ''' not read: FEditAusweis keeps it as loaded, not as the mode combo is switched. The
-  ''' placeholder "Keine Ausgabe" writes nothing and sets autoid to no card.
+  ''' and "-1" when none was picked) the card holds that PNR and no typed holder, office or birth
+  ''' date, otherwise the typed holder. PnrZuw is not read: FEditAusweis keeps it as loaded, not
+  ''' as the mode combo is switched. The placeholder "Keine Ausgabe" writes nothing and sets
+  ''' autoid to no card.
   ''' </summary>
   Public Shared Function InsertUpdateAusweis(ds As TORTERIODataSource, Ausweisnr As String, Anmerkung As String, ByRef Modus As EnumAusweis, PnrZuw As Boolean, ByRef AusweisAutoid As Object,
                                              Dienststelle As String, Name As String, Pnr As String, Gebdat As String, GebdatGesetzt As Boolean, VorRueckGesetzt As Boolean, VorRueckDat As Date) As Boolean
@@ -62,6 +63,8 @@ Public Class DBLayerAusweis
       If Pnr <> "" AndAlso Pnr <> "-1" Then
         insup.AddDataParameter("pnr", Pnr)
         insup.AddDataParameter("ident", Nothing)
+        insup.AddDataParameter("dienststelle", Nothing)
+        insup.AddDataParameter("gebdat", Nothing)
       Else
         insup.AddDataParameter("pnr", Nothing)
         insup.AddDataParameter("ident", Name)

@@ -67,10 +67,11 @@ Namespace Global.TORTERIO.BLL.DRARALIO
             AddHandler Load, Sub() LoadList()
         End Sub
 
-        Private Function Words() As List(Of Integer())
-            Dim list As New List(Of Integer()) From {New Integer() {m_Cat, m_Wid}}
+        Private Function Words() As List(Of (Cat As Integer, Wid As Integer))
+            Dim list As New List(Of (Cat As Integer, Wid As Integer)) From {(m_Cat, m_Wid)}
             For Each w In MehrfachAnzeigeWords.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
-                list.Add(w.Split(","c).Select(Function(x) CInt(x)).ToArray)
+                Dim teile = w.Split(","c)
+                list.Add((CInt(teile(0)), CInt(teile(1))))
             Next
             Return list
         End Function
@@ -79,7 +80,7 @@ Namespace Global.TORTERIO.BLL.DRARALIO
             Dim dt As DataTable = Nothing
             For Each w In Words().Distinct
                 Dim part = m_ds.RunQuery("select docid, FileName, Bezeichnung, Path, created from T_DOC_EXT where CategoryID=@c and WID=@w and RKV_ID=@k",
-                                         m_ds.GetNewParameter("@c", w(0)), m_ds.GetNewParameter("@w", w(1)), m_ds.GetNewParameter("@k", m_Key))
+                                         m_ds.GetNewParameter("@c", w.Cat), m_ds.GetNewParameter("@w", w.Wid), m_ds.GetNewParameter("@k", m_Key))
                 If dt Is Nothing Then dt = part Else dt.Merge(part)
             Next
             Grid.DataSource = dt

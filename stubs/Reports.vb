@@ -119,6 +119,11 @@ Namespace Global.TORTERIO.BLL.DRARALIO
                     Using r = cmd.ExecuteReader
                         Data.Load(r)
                     End Using
+                    ' Die Berichtsdaten tragen keine Einschränkungen der Quelltabellen.
+                    Data.Constraints.Clear()
+                    For Each c As DataColumn In Data.Columns
+                        c.AllowDBNull = True
+                    Next
                 End Using
             End If
             Dim e As New UpdateReportDataSetEventArgs With {.ReportName = SelectedReport, .Data = Data}

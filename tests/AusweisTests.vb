@@ -198,7 +198,7 @@ Public Class AusweisTests
         Listenzeile("F-1").Selected = True
         Main.cmnEditAusweis.PerformClick()
         Assert.Equal("2|True|False|15.03.1980", zustand)
-        Assert.Equal("0000001", Karte("F-1")("pnr"))
+        Assert.Equal({"0000001", "", ""}, {Karte("F-1")("pnr"), Karte("F-1")("dienststelle").ToString, Karte("F-1")("gebdat").ToString})
         Assert.Equal("Huber Eva", CType(Listenzeile("F-1").DataBoundItem, DataRowView)("ident"))
         Assert.Equal("", Fehlerprotokoll())
     End Sub

@@ -30,11 +30,14 @@ Public Class BerichtDokumentTests
         Starte()
         Assert.Equal("Dokumente (0)", Zeilen()(0)("anzahlDokumente"))
         Dim neu = Datei("Vertrag.pdf")
+        Dim gelistet = 0
         BeiDialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(f)
                                                       f.AddDocument(neu)
+                                                      gelistet = f.Grid.Rows.Count
                                                       f.Close()
                                                   End Sub)
         ZelleKlick(Main.dgPers, "colDokumente", Zeile("0000001"))
+        Assert.Equal(1, gelistet)
         Assert.Equal("Dokumente (1)", Zeilen()(0)("anzahlDokumente"))
         Assert.True(IO.File.Exists(IO.Path.Combine(Folder, "Dok", "0000001", "Vertrag.pdf")))
         Assert.Equal("", Fehlerprotokoll())
@@ -106,7 +109,10 @@ Public Class BerichtDokumentTests
         Dim ordner = IO.Path.Combine(Folder, "Berichte")
         IO.Directory.CreateDirectory(IO.Path.Combine(ordner, "PERS"))
         IO.File.WriteAllText(IO.Path.Combine(ordner, "PERS", "Ersthelfer_Stockwerksbeauftragter.sql"),
-                          "select 'Haus A' as Wirtschaftskoerper, 'Huber' as Name union all select 'Haus A', 'Muster' union all select 'Haus B', 'Neu'")
+                          "select case pnr when '0000003' then 'Haus B' else 'Haus A' end as Wirtschaftskoerper, fnam as Name, pnr from T_FMS_PERSON order by pnr")
+        Person("0000001", "Huber", "Eva", 10)
+        Person("0000002", "Muster", "Max", 10)
+        Person("0000003", "Neu", "Nora", 10)
         Setze("ReportsPath", ordner)
         Starte()
         Klick(Alle(Main).OfType(Of TORTERIO.PlugInLib.ucHeader).First.cmdReport)
