@@ -1,6 +1,7 @@
 ' Stand-in for the host's report viewer: a window that shows the selected report's name, its
 ' filter, SQL and report parameters and the report's data (from "<ReportsPath>\<Gruppe>\<Bericht>.sql"
-' when such a file exists, changed by a handler of UpdateReportDataSetEvent).
+' when such a file exists, changed by a handler of UpdateReportDataSetEvent); the user chooses the
+' report from the group's .sql files when SelectReportEnabled.
 Imports System.Data.Common
 Imports System.IO
 Imports System.Windows.Forms
@@ -75,6 +76,8 @@ Namespace Global.TORTERIO.BLL.DRARALIO
         Public Property Data As DataTable
         Public ReadOnly Property Info As New Label With {.Dock = DockStyle.Top, .AutoSize = True}
         Public ReadOnly Property Grid As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True}
+        ''' <summary>Die Berichte der Gruppe (die .sql-Dateien ihres Ordners), wählbar wenn SelectReportEnabled.</summary>
+        Public ReadOnly Property Auswahl As New ComboBox With {.Dock = DockStyle.Top, .DropDownStyle = ComboBoxStyle.DropDownList}
         Private ReadOnly m_Connection As DbConnection
 
         Public Sub New(path As String, group As String, objects As Object, connection As DbConnection, bemerkung As String, user As String, style As ReportWindowStyle, ausgabe As EnumReportAusgabe)
@@ -90,7 +93,19 @@ Namespace Global.TORTERIO.BLL.DRARALIO
                 AddHandler cmd.Click, AddressOf Button_Click
                 bar.Controls.Add(cmd)
             Next
-            Controls.AddRange(New Control() {Grid, Info, bar})
+            Controls.AddRange(New Control() {Grid, Info, Auswahl, bar})
+        End Sub
+
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            Dim folder = Path.Combine(If(ReportFolder, ""), If(Group, ""))
+            If Directory.Exists(folder) Then Auswahl.Items.AddRange(Directory.GetFiles(folder, "*.sql").Select(Function(f) Path.GetFileNameWithoutExtension(f)).OrderBy(Function(f) f).ToArray)
+            Auswahl.SelectedItem = SelectedReport
+            Auswahl.Enabled = SelectReportEnabled
+            AddHandler Auswahl.SelectedIndexChanged, Sub()
+                                                         SelectedReport = CStr(Auswahl.SelectedItem)
+                                                         RunReport()
+                                                     End Sub
+            MyBase.OnLoad(e)
         End Sub
 
         Private Sub Button_Click(sender As Object, e As EventArgs)
@@ -116,14 +131,11 @@ Namespace Global.TORTERIO.BLL.DRARALIO
                         dp.Value = If(p.Value, DBNull.Value)
                         cmd.Parameters.Add(dp)
                     Next
-                    Using r = cmd.ExecuteReader
-                        Data.Load(r)
+                    ' Fill legt nur die Spalten an, ohne Schlüssel und Einschränkungen der Quelltabellen.
+                    Using a = DbProviderFactories.GetFactory(m_Connection).CreateDataAdapter
+                        a.SelectCommand = cmd
+                        a.Fill(Data)
                     End Using
-                    ' Die Berichtsdaten tragen keine Einschränkungen der Quelltabellen.
-                    Data.Constraints.Clear()
-                    For Each c As DataColumn In Data.Columns
-                        c.AllowDBNull = True
-                    Next
                 End Using
             End If
             Dim e As New UpdateReportDataSetEventArgs With {.ReportName = SelectedReport, .Data = Data}

@@ -109,16 +109,16 @@ Public Class BerichtDokumentTests
         Dim ordner = IO.Path.Combine(Folder, "Berichte")
         IO.Directory.CreateDirectory(IO.Path.Combine(ordner, "PERS"))
         IO.File.WriteAllText(IO.Path.Combine(ordner, "PERS", "Ersthelfer_Stockwerksbeauftragter.sql"),
-                          "select case pnr when '0000003' then 'Haus B' else 'Haus A' end as Wirtschaftskoerper, fnam as Name, pnr from T_FMS_PERSON order by pnr")
-        Person("0000001", "Huber", "Eva", 10)
-        Person("0000002", "Muster", "Max", 10)
-        Person("0000003", "Neu", "Nora", 10)
+                          "select l.Wirtschaftskoerper, p.fnam as Name, p.pnr, l.LIEGID from T_FMS_PERSON p join T_LIEGENSCHAFT l on l.KBEZ = p.dort order by p.pnr")
+        Ds.ExcecuteNonQuery("insert into T_LIEGENSCHAFT (LIEGID, KBEZ, Wirtschaftskoerper) values ('100001', 'A', 'Haus A'), ('100002', 'B', 'Haus B')")
+        Person("0000001", "Huber", "Eva", 10, "dort=A")
+        Person("0000002", "Muster", "Max", 10, "dort=A")
+        Person("0000003", "Neu", "Nora", 10, "dort=B")
         Setze("ReportsPath", ordner)
         Starte()
         Klick(Alle(Main).OfType(Of TORTERIO.PlugInLib.ucHeader).First.cmdReport)
         Dim b = Berichte().Single
-        b.SelectedReport = "Ersthelfer_Stockwerksbeauftragter"
-        b.RunReport()
+        b.Auswahl.SelectedItem = "Ersthelfer_Stockwerksbeauftragter"
         Dim je = b.Data.Rows.Cast(Of DataRow).GroupBy(Function(r) CStr(r("Wirtschaftskoerper"))).ToDictionary(Function(g) g.Key, Function(g) g.Count)
         Assert.Equal(67, je("Haus A"))
         Assert.Equal(67, je("Haus B"))
