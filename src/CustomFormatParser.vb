@@ -16,10 +16,11 @@ Public Class CustomFormatParser
 
     Public Function Parse(val As Object) As Boolean Implements IParser.Parse
         Try
-            ' With AllowNull set, an empty string still has to match the pattern, so "*"
-            ' accepts it but "#" does not.
+            ' With AllowNull set, a null value passes, but an empty string still has to match the
+            ' pattern, so "*" accepts it but "#" does not.
             If val Is Nothing OrElse val.ToString() = String.Empty Then
                 If Not AllowNull Then Return False
+                If val Is Nothing Then Return True
             End If
 
             If val.ToString Like m_Format Then Return True

@@ -193,7 +193,7 @@ Public Class DBLayer
 
   ''' <summary>
   ''' True means the external number is free, i.e. no other pnr uses it. On an exception the
-  ''' function falls through and returns False, the default of Boolean.
+  ''' error is shown and the function returns False, the default of Boolean.
   ''' </summary>
   Public Shared Function CheckExtPNRExist(ds As TORTERIODataSource, extpnr As String, pnr As String) As Boolean
     Try
@@ -206,7 +206,7 @@ Public Class DBLayer
       Return True
 
     Catch ex As Exception
-
+      LogHandler.ShowError(GetType(DBLayer), "Fehler beim Prüfen der externen PNR " & ex.Message, ex)
     End Try
 
   End Function
@@ -545,7 +545,7 @@ Public Class DBLayer
       t.Art = dr("Art")
       CreateEventAbortExsisting(ds, "Personaldatenverwaltung", "Erinnerung_Personal", dr("autoid"), t, userId)
 
-      FMCommon.InsertIntoHistory(ds, "Personaldatenverwaltung", "Erinnerung", "Ändern einer Erinnerung", "ErinnerungsAutoid:" & dr("autoid") & " Neuer Wert: " & dr("erinnerungsdatum"), userId)
+      FMCommon.InsertIntoHistory(ds, "Personaldatenverwaltung", "Erinnerung", "Ändern einer Erinnerung", "ErinnerungsAutoid:" & dr("autoid") & " Neuer Wert: " & dr("Erinnerungdt"), userId)
       Return True
     Catch ex As Exception
       LogHandler.ShowError(GetType(DBLayer), "Fehler beim Speichern der Erinnerung " & ex.Message, ex)

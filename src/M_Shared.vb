@@ -97,9 +97,8 @@ Module M_Shared
             ' In VB, Nothing compares equal to String.Empty, so a missing path also takes the Else
             ' branch.
             If image_Path <> String.Empty Then
-                Using fs As New IO.FileStream(image_Path, IO.FileMode.Open, IO.FileAccess.Read)
-                    Return System.Drawing.Image.FromStream(fs)
-                End Using
+                ' The image keeps its stream for its whole lifetime, so it reads from a copy in memory.
+                Return System.Drawing.Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(image_Path)))
             Else
                 Return Nothing
             End If

@@ -167,9 +167,9 @@ Partial Public Class PersMain
                     If o.GewerkID = 310 Then 'Person Gewerk
                         Dim aImage As System.Drawing.Image = M_Shared.ImageFromInventarNr(o.RKVId)
                         If aImage IsNot Nothing Then
-                            ' Dictionary.Add throws on a duplicate key, so two selected elements
-                            ' with the same RKVId would end this loop with an exception.
-                            m_ImageCache.Add(o.RKVId, aImage)
+                            ' Two selected elements with the same RKVId share one cache entry; the
+                            ' image loaded last replaces the first.
+                            m_ImageCache(o.RKVId) = aImage
                             m_SelectCache.Add(o)
                         End If
                     End If
@@ -223,7 +223,7 @@ Partial Public Class PersMain
 
                 ' Rotation is taken as radians and turned into degrees, pivoting on the shifted
                 ' corner so the frame follows the plan's rotation.
-                aMatrix.RotateAt(CSng(aDoc.Rotation / 3.14 * 180), New PointF(newPoint.X, newPoint.Y))
+                aMatrix.RotateAt(CSng(aDoc.Rotation / Math.PI * 180), New PointF(newPoint.X, newPoint.Y))
                 e.Graphics.Transform = aMatrix
                 ' factor scales the ring thickness. At 1 each ring is one unit wide.
                 factor = 1

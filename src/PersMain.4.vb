@@ -169,7 +169,7 @@ Partial Public Class PersMain
                         Dim hasRight As Boolean = True
                         ' A row is kept as soon as one of its site IDs grants read; rows where no
                         ' site ID does are removed. If the check throws for a row, that row is
-                        ' kept.
+                        ' removed too.
                         For Each ID As String In dr("liegids").ToString.TrimEnd(",").Split(",")
                             If m_SecProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, ID).AllowRead Then
                                 hasRight = False
@@ -180,6 +180,7 @@ Partial Public Class PersMain
                             toRemove.Add(dr)
                         End If
                     Catch ex As Exception
+                        toRemove.Add(dr)
                     End Try
 
                 Next
@@ -206,7 +207,7 @@ Partial Public Class PersMain
             For Each Col As DataColumn In m_Pers.Columns
                 If Col.DataType.FullName = GetType(String).FullName Then
                     ' Text columns get a substring match: Like '*x*'.
-                    strCriteria &= Col.ColumnName & " Like '*" & Filter & "*' OR "
+                    strCriteria &= Col.ColumnName & " Like '*" & Filter.Replace("'", "''") & "*' OR "
                 ElseIf IsNumeric(Filter) AndAlso Col.DataType IsNot GetType(DateTime) Then
                     ' A comma decimal is turned into a dot and outer dots are stripped. The value
                     ' is compared only when exactly one dot remains. "1,5" becomes "1.5" and is

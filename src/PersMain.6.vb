@@ -83,7 +83,7 @@ Partial Public Class PersMain
             frmReports.StartPosition = FormStartPosition.CenterScreen
             frmReports.Show()
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(PersMain), "Fehler beim Öffnen des Berichts " & ex.Message, ex)
         End Try
     End Sub
 
@@ -152,7 +152,7 @@ Partial Public Class PersMain
             form.WindowState = FormWindowState.Normal
             ' Windows are placed left to right in dictionary order, all at the top edge of the
             ' working area.
-            form.Location = New Point(width * cnt, 0)
+            form.Location = New Point(workingArea.X + width * cnt, workingArea.Y)
             form.Size = New Size(width, currentScreen.WorkingArea.Height)
             cnt += 1
         Next
@@ -225,6 +225,7 @@ Partial Public Class PersMain
                 Next
                 listLiegIDs = listLiegIDs.Distinct.ToList
                 For Each liegID In listLiegIDs
+                    listRows.Clear()
                     For Each row In dt2.Rows
                         If row.Item("Wirtschaftskoerper") = liegID Then
                             listRows.Add(row)
@@ -274,7 +275,7 @@ Partial Public Class PersMain
                 e.UpdatedData = dt2
             End If
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(PersMain), "Fehler beim Aufbereiten der Berichtsdaten " & ex.Message, ex)
         End Try
     End Sub
 

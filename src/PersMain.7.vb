@@ -111,7 +111,7 @@ Partial Public Class PersMain
                 Dim dt As DataTable = m_datasource.RunQuery(strSQL)
                 For Each dr As DataRow In dt.Rows
                     ' A row counts as a person when either the first or the last name is present.
-                    If dr("vorname") <> String.Empty OrElse dr("nachname") <> String.Empty Then
+                    If dr("vorname").ToString <> String.Empty OrElse dr("nachname").ToString <> String.Empty Then
 
                         ' Stored names are right-trimmed, but the imported names are not. When
                         ' several persons match, the first row's pnr is used.
@@ -129,7 +129,7 @@ Partial Public Class PersMain
                             upMan.AddDataParameter("ausdat", dr("ausstellungsdat").ToString)
                             upMan.PerformInsert()
                             ' insert histoy 
-                            If dr("ausstellungsdat") <> String.Empty Then
+                            If dr("ausstellungsdat").ToString <> String.Empty Then
                                 ' The history entry links to the highest autoid, which relies on
                                 ' the row just inserted holding it.
                                 Dim idusweis As Integer = FMCommon.GetMaxAutoIDFromTable(m_datasource, "t_fms_pers_ausweis", "autoid")
@@ -144,7 +144,7 @@ Partial Public Class PersMain
                             upMan.AddDataParameter("pnr", dt_findperson.Rows(0)("pnr"))
                             upMan.PerformInsert()
                             ' insert histoy 
-                            If dr("ausstellungsdat") <> String.Empty Then
+                            If dr("ausstellungsdat").ToString <> String.Empty Then
                                 Dim idusweis As Integer = FMCommon.GetMaxAutoIDFromTable(m_datasource, "t_fms_pers_ausweis", "autoid")
                                 DBLayerAusweis.InsertHistoryEintrag(m_datasource, dr("ausstellungsdat").ToString, idusweis, "Ausgabe", m_SecProvider.CurrentUser.ID)
 
@@ -154,7 +154,7 @@ Partial Public Class PersMain
                     Else
                         ' A row without either name still creates a card, but only when a card
                         ' number is given.
-                        If dr("nr") <> String.Empty Then
+                        If dr("nr").ToString <> String.Empty Then
                             Dim upMan As New InsertUpateManager(m_datasource, "t_fms_pers_ausweis")
                             upMan.AddDataParameter("ausweisnr", dr("nr").ToString)
                             upMan.PerformInsert()
@@ -176,6 +176,7 @@ Partial Public Class PersMain
     ''' </summary>
     Private Sub cmnSOLDERIOImport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnSOLDERIOImport.Click
         Dim App As Object = Nothing
+        Dim transaktion As Boolean = False
 
         Try
 
@@ -213,8 +214,10 @@ Partial Public Class PersMain
                     Dim strUptBemerkung As String = ""
 
                     ' Both tables are emptied completely before the loop, so only rows written by
-                    ' this run remain in them. No transaction is visible, so an exception later in
-                    ' the loop leaves them partly refilled.
+                    ' this run remain in them. The import runs in one transaction, so an exception
+                    ' later in the loop rolls it back and leaves them as they were.
+                    m_datasource.ExcecuteNonQuery("begin transaction")
+                    transaktion = True
                     strSQL_del = "delete from T_FM_BELEGKOSTEN_PERS"
                     m_datasource.ExcecuteNonQuery(strSQL_del)
 
@@ -222,8 +225,8 @@ Partial Public Class PersMain
                     m_datasource.ExcecuteNonQuery(strSQL_del)
 
                     ' arr holds rows 1 to 500 of columns A to Z, 1-based. Row 1 is skipped, and
-                    ' the loop stops at the first row whose column A is empty.
-                    For I As Integer = 2 To 1000
+                    ' the loop stops at the first row whose column A is empty or after row 500.
+                    For I As Integer = 2 To arr.GetUpperBound(0)
 
                         If arr(I, 1) Is Nothing OrElse arr(I, 1).ToString = String.Empty Then
 
@@ -234,8 +237,7 @@ Partial Public Class PersMain
                         ' person. Its second space-separated word becomes kost and the remaining
                         ' words become bemerkung. Both apply to every following person row until
                         ' the next header. For example, "A B C D" gives kost "B" and bemerkung "C
-                        ' D " with a trailing space. A header with only one word throws here and
-                        ' ends the whole import through the Catch.
+                        ' D " with a trailing space. A header with only one word gives an empty kost.
                         If arr(I, 2) Is Nothing AndAlso arr(I, 1).ToString <> String.Empty Then
                             bemerkung = ""
                             kost = ""
@@ -243,7 +245,7 @@ Partial Public Class PersMain
                             For sI = 2 To tSplitArr.Length - 1
                                 bemerkung = bemerkung & tSplitArr(sI) & " "
                             Next
-                            kost = tSplitArr(1)
+                            If tSplitArr.Length > 1 Then kost = tSplitArr(1)
 
                             Continue For
                         End If
@@ -357,27 +359,25 @@ Partial Public Class PersMain
                                 upMan.PerformUpdate()
                             End If
 
-
-                            Dim tKostenstelle As String = kost
-                            ' A cost-allocation row is written only for persons created in this
-                            ' run. Since the table was emptied at the start, existing persons end
-                            ' up with no row here.
-                            upMan = New InsertUpateManager(m_datasource, "T_FM_BELEGKOSTEN_PERS")
-                            upMan.AddDataParameter("vers_id", 999) ' wird in verteilung_pers aktualisiert
-                            upMan.AddDataParameter("pnr", tpnr)
-                            upMan.AddDataParameter("dvernr", tdvernr)
-                            upMan.AddDataParameter("kosten_id", tKostenstelle)
-                            ' DOC_WID_ITEMZeugnis is 100, so the person's whole cost goes to the
-                            ' single cost center taken from the header.
-                            upMan.AddDataParameter("prozent", DOC_WID_ITEMZeugnis)
-
-                            upMan.AddDataParameter("cruid", m_SecProvider.CurrentUser.ID)
-                            upMan.AddDataParameter("crdat", Now)
-                            upMan.AddDataParameter("chuid", m_SecProvider.CurrentUser.ID)
-                            upMan.AddDataParameter("chdat", Now)
-                            upMan.PerformInsert()
-
                         End If
+
+                        Dim tKostenstelle As String = kost
+                        ' A cost-allocation row is written for every person of the workbook, as the
+                        ' table was emptied at the start.
+                        Dim upManKosten As New InsertUpateManager(m_datasource, "T_FM_BELEGKOSTEN_PERS")
+                        upManKosten.AddDataParameter("vers_id", 999) ' wird in verteilung_pers aktualisiert
+                        upManKosten.AddDataParameter("pnr", tpnr)
+                        upManKosten.AddDataParameter("dvernr", tdvernr)
+                        upManKosten.AddDataParameter("kosten_id", tKostenstelle)
+                        ' DOC_WID_ITEMZeugnis is 100, so the person's whole cost goes to the
+                        ' single cost center taken from the header.
+                        upManKosten.AddDataParameter("prozent", DOC_WID_ITEMZeugnis)
+
+                        upManKosten.AddDataParameter("cruid", m_SecProvider.CurrentUser.ID)
+                        upManKosten.AddDataParameter("crdat", Now)
+                        upManKosten.AddDataParameter("chuid", m_SecProvider.CurrentUser.ID)
+                        upManKosten.AddDataParameter("chdat", Now)
+                        upManKosten.PerformInsert()
 
                     Next
 
@@ -394,6 +394,8 @@ Partial Public Class PersMain
                         m_datasource.ExcecuteNonQuery(strSQL)
 
                     Next
+                    m_datasource.ExcecuteNonQuery("commit transaction")
+                    transaktion = False
 
 
                     'mitarbeiter, die nicht mehr beschäftigt sind, austreten lassen
@@ -422,6 +424,7 @@ Partial Public Class PersMain
             End If
 
         Catch ex As Exception
+            If transaktion Then m_datasource.ExcecuteNonQuery("rollback transaction")
             If App IsNot Nothing Then
                 App.Quit() ' für excel
             End If

@@ -18,6 +18,7 @@ Partial Public Class PersMain
 
     Private Sub SOLDERIOImport2ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SOLDERIOImport2ToolStripMenuItem.Click
         Dim oXLApp
+        Dim transaktion As Boolean = False
         Try
 
             If MsgBox("Datenimport starten", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = vbYes Then
@@ -35,8 +36,10 @@ Partial Public Class PersMain
                     Dim freieAnreden As String = ""
                     Dim rspectyp As String = ""
                     Dim sql As String = "delete from T_FM_BELEGKOSTEN_PERS"
+                    m_datasource.ExcecuteNonQuery("begin transaction")
+                    transaktion = True
                     m_datasource.ExcecuteNonQuery(sql)
-                    For i = 2 To 1000
+                    For i = 2 To myArray.GetUpperBound(0)
                         If myArray(i, 1) Is Nothing OrElse myArray(i, 1).ToString = String.Empty Then
 
                             Exit For
@@ -49,10 +52,11 @@ Partial Public Class PersMain
                             For j = 2 To splitchek.Length - 1
                                 freieAnreden += splitchek(j) + " "
                             Next
-                            If myArray(i + 1, 1).ToString = "105" Then
+                            Dim naechste As Object = If(i < myArray.GetUpperBound(0), myArray(i + 1, 1), Nothing)
+                            If Convert.ToString(naechste) = "105" Then
                                 rspectyp = "101" + splitchek(1)
                             Else
-                                rspectyp = myArray(i + 1, 1) & splitchek(1)
+                                rspectyp = naechste & splitchek(1)
                             End If
 
                         Else
@@ -73,6 +77,8 @@ Partial Public Class PersMain
                             insertMgr.PerformInsert()
                         End If
                     Next
+                    m_datasource.ExcecuteNonQuery("commit transaction")
+                    transaktion = False
                     oXLApp.Quit()
                     MsgBox("Import erfolgreich", MsgBoxStyle.Information)
                 Else
@@ -81,6 +87,7 @@ Partial Public Class PersMain
             End If
 
         Catch ex As Exception
+            If transaktion Then m_datasource.ExcecuteNonQuery("rollback transaction")
             If oXLApp IsNot Nothing Then oXLApp.Quit()
 
             LogHandler.ShowError(GetType(PersMain), "Fehler beim Datenimport " + ex.Message, ex)
@@ -141,9 +148,11 @@ Partial Public Class PersMain
                             sqlin = "insert into T_telvz_vwMitarbeiterErw (handy,email,id,abteilungsid)  values ('" + fullname + "','" + internetadresse + "','" + pnr + "',0)"
                         ElseIf oberkategorie = "Extern" Then
                             sqlin = "insert into T_telvz_vwMitarbeiterErw (klappe,email,id,abteilungsid)  values ('" + fullname + "','" + internetadresse + "','" + pnr + "',0)"
+                        ElseIf oberkategorie = "Lync" Then
+                            m_datasource.ExcecuteNonQuery("insert into T_telvz_vwMitarbeiterErw (klappe,email,hauptnrbez,id,abteilungsid) values (@klappe,@email,'Lync',@id,0)", m_datasource.GetNewParameter("@klappe", lastNname + " " + firstname), m_datasource.GetNewParameter("@email", vntData(i, 12)), m_datasource.GetNewParameter("@id", pnr))
                         End If
                     End If
-                    m_datasource.ExcecuteNonQuery(sqlin)
+                    If sqlin <> String.Empty Then m_datasource.ExcecuteNonQuery(sqlin)
 
                 Else
                     Dim pnrPers As String = dt.Rows(0)("pnr")
@@ -163,7 +172,7 @@ Partial Public Class PersMain
                             End If
 
                         End If
-                        m_datasource.ExcecuteNonQuery(sqleleup)
+                        If sqleleup <> String.Empty Then m_datasource.ExcecuteNonQuery(sqleleup)
                     Else
                         Dim sqlin = ""
                         If oberkategorie Is Nothing Then
@@ -173,9 +182,11 @@ Partial Public Class PersMain
                                 sqlin = "insert into T_telvz_vwMitarbeiterErw (handy,email,id,abteilungsid)  values ('" + fullname + "','" + internetadresse + "','" + pnrPers + "',0)"
                             ElseIf oberkategorie = "Extern" Then
                                 sqlin = "insert into T_telvz_vwMitarbeiterErw (klappe,email,id,abteilungsid)  values ('" + fullname + "','" + internetadresse + "','" + pnrPers + "',0)"
+                            ElseIf oberkategorie = "Lync" Then
+                                m_datasource.ExcecuteNonQuery("insert into T_telvz_vwMitarbeiterErw (klappe,email,hauptnrbez,id,abteilungsid) values (@klappe,@email,'Lync',@id,0)", m_datasource.GetNewParameter("@klappe", lastNname + " " + firstname), m_datasource.GetNewParameter("@email", vntData(i, 12)), m_datasource.GetNewParameter("@id", pnrPers))
                             End If
                         End If
-                        m_datasource.ExcecuteNonQuery(sqlin)
+                        If sqlin <> String.Empty Then m_datasource.ExcecuteNonQuery(sqlin)
 
                     End If
 

@@ -94,14 +94,15 @@ Public Class AusweisTests
         Person("0000001", "Huber", "Eva", 10)
         Ds.ExcecuteNonQuery("insert into XX_TempFuerPAImport (nr, vorname, nachname, anm, dst, gebdate, ausstellungsdat) values " &
                             "('I-1', 'Eva', 'Huber', 'gefunden', '', '', '01.03.2024'), ('I-2', 'Max', 'Neu', 'fremd', 'IT', '02.02.1990', '05.03.2024'), " &
-                            "('I-3', '', '', 'ohne Name', '', '', '06.03.2024'), ('', '', '', 'leer', '', '', '')")
+                            "('I-3', '', '', 'ohne Name', '', '', '06.03.2024'), ('', '', '', 'leer', '', '', ''), ('I-4', NULL, 'Muster', 'ohne Vorname', '', '', NULL)")
         Starte()
         Assert.True(Main.cmnuDatenimport.Available)
         ' Der Menüpunkt ist im Designer und in ApplyRights ausgeschaltet (Enabled = False).
         Main.cmnuDatenimport.Enabled = True
         Main.cmnuDatenimport.PerformClick()
         Assert.Equal({"Datenimport starten", "durch"}, Meldungen.ToArray)
-        Assert.Equal(3, CInt(Ds.GetValue("select count(*) from T_FMS_PERS_AUSWEIS")))
+        Assert.Equal(4, CInt(Ds.GetValue("select count(*) from T_FMS_PERS_AUSWEIS")))
+        Assert.Equal("Muster ", Karte("I-4")("ident"))
         Dim gefunden = Karte("I-1")
         Assert.Equal("0000001", gefunden("pnr"))
         Assert.Equal("01.03.2024", gefunden("ausdat"))

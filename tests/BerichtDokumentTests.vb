@@ -114,6 +114,9 @@ Public Class BerichtDokumentTests
         Person("0000001", "Huber", "Eva", 10, "dort=A")
         Person("0000002", "Muster", "Max", 10, "dort=A")
         Person("0000003", "Neu", "Nora", 10, "dort=B")
+        For i = 4 To 9
+            Person("000000" & i, "Weitere", "", 10, "dort=A")
+        Next
         Setze("ReportsPath", ordner)
         Starte()
         Klick(Alle(Main).OfType(Of TORTERIO.PlugInLib.ucHeader).First.cmdReport)
@@ -122,7 +125,7 @@ Public Class BerichtDokumentTests
         Dim je = b.Data.Rows.Cast(Of DataRow).GroupBy(Function(r) CStr(r("Wirtschaftskoerper"))).ToDictionary(Function(g) g.Key, Function(g) g.Count)
         Assert.Equal(67, je("Haus A"))
         Assert.Equal(67, je("Haus B"))
-        Assert.Equal({"Huber", "Muster", "Neu"}, b.Data.Rows.Cast(Of DataRow).Where(Function(r) Not IsDBNull(r("Name"))).Select(Function(r) CStr(r("Name"))).ToArray)
+        Assert.Equal({"Huber", "Muster", "Neu"}.Concat(Enumerable.Repeat("Weitere", 6)), b.Data.Rows.Cast(Of DataRow).Where(Function(r) Not IsDBNull(r("Name"))).Select(Function(r) CStr(r("Name"))).ToArray)
     End Sub
 
     Private Sub NeueErinnerung(d As ucDetails, beschreibung As String, art As String, datum As Date)

@@ -55,7 +55,7 @@ Public Class ImportPlanTests
               {"Gruppe K100 Verwaltung Wien"},
               {"x", "y", Nothing, 4711, "Huber", "Eva", "01.02.2010", Nothing, "eva@firma.at", "0664 1", "KU1"},
               {"x", "y", Nothing, 4712, "Muster", "Max", "03.04.2015", Nothing, Nothing, Nothing, Nothing},
-              {Nothing}, {"nach der Leerzeile", "z", Nothing, 4713})
+              {"Einzeln"}, {Nothing}, {"nach der Leerzeile", "z", Nothing, 4713})
         Try
             Starte()
             Main.cmnSOLDERIOImport.PerformClick()
@@ -67,11 +67,22 @@ Public Class ImportPlanTests
         Assert.Equal("Max;Muster;10", Werte("select vnam, fnam, perstype from T_FMS_PERSON where pnr='0004712'"))
         Assert.Equal("0004711;Eva;Huber;eva@firma.at;0664 1;1|0004712;Max;Muster;;;1", Werte("select id, vorname, nachname, email, handy, AbteilungsID from T_telvz_vwMitarbeiterErw order by id"))
         Assert.Equal("0004711;1;KU1|0004712;1;", Werte("select pnr, dvernr, bemerkung from T_FMS_PERSON_EXTENDED order by pnr"))
-        Assert.Equal("0004712;1;K100;100", Werte("select pnr, dvernr, kosten_id, prozent from T_FM_BELEGKOSTEN_PERS"))
+        Assert.Equal("0004711;1;K100;100|0004712;1;K100;100", Werte("select pnr, dvernr, kosten_id, prozent from T_FM_BELEGKOSTEN_PERS order by pnr"))
         Assert.Equal("0004711;Verwaltung Wien ", Werte("select ipa_pnr, ipa_dstnrk from T_FM_BELEGPERS"))
         Assert.StartsWith("Meldung wurde in die Zwischenablage kopiert", Meldungen(1))
         Assert.Contains("update t_fms_person set audat='23.10.2012'", Clipboard.GetText())
         Assert.Equal("Import erfolgreich", Meldungen(2))
+
+        ' Ein Blatt, das alle 500 gelesenen Zeilen füllt, endet nach der letzten.
+        Mappe(Mappe1, New Object()() {New Object() {"Kopf"}, New Object() {"Gruppe K200 Voll"}}.Concat(
+              Enumerable.Range(1, 498).Select(Function(n) New Object() {"x", "y", Nothing, 5000 + n, "Name", "Vorname", "01.01.2020"})).ToArray)
+        Try
+            Main.cmnSOLDERIOImport.PerformClick()
+        Finally
+            File.Delete(Mappe1)
+        End Try
+        Assert.Equal("", Fehlerprotokoll())
+        Assert.Equal(498, CInt(Ds.GetValue("select count(*) from T_FM_BELEGKOSTEN_PERS where kosten_id='K200'")))
     End Sub
 
     <Fact>
@@ -91,18 +102,32 @@ Public Class ImportPlanTests
         Assert.Equal("", Fehlerprotokoll())
         Assert.Equal("0004711;1;101200;100;999|2345678;1;7300;100;999", Werte("select pnr, dvernr, kosten_id, prozent, vers_id from T_FM_BELEGKOSTEN_PERS order by pnr"))
         Assert.Equal("Import erfolgreich", Meldungen.Last)
+
+        ' Bricht der Import an einer Zeile ohne Nummer ab, bleiben die Kostenstellen wie sie waren.
+        Mappe(Mappe2, {"Kopf"}, {"Gruppe 500"}, {7, "y"})
+        Try
+            Menue(Main.SOLDERIOImport2ToolStripMenuItem)
+        Finally
+            File.Delete(Mappe2)
+        End Try
+        Assert.Contains("Fehler beim Datenimport", Fehlerprotokoll())
+        Assert.Equal("0004711;101200|2345678;7300", Werte("select pnr, kosten_id from T_FM_BELEGKOSTEN_PERS order by pnr"))
     End Sub
 
     <Fact>
     Public Sub Abgleich_der_Telefonliste_legt_Personen_an_und_setzt_Kontakte()
         Person("0000001", "Huber", "Eva", 10)
         Person("0000002", "Muster", "Max", 10)
+        Person("0000003", "Klein", "Kai", 10)
         Ds.ExcecuteNonQuery("insert into T_telvz_vwMitarbeiterErw (id, klappe) values ('0000002', 'alt')")
         ' Eine xlsx unter dem Namen .xls: der Leser erkennt das Format am Inhalt.
         Mappe(Telefonliste, {"Name", "Vorname"},
               {"Neu", "Nora", Nothing, Nothing, "Neu", "Nora", Nothing, Nothing, Nothing, Nothing, Nothing, "nora@firma.at"},
               {"Huber", "Eva", Nothing, "Extern", "Huber", "Eva", Nothing, Nothing, Nothing, Nothing, Nothing, "eva@firma.at"},
               {"Muster", "Max", Nothing, "Lync", "Muster", "Max", Nothing, Nothing, Nothing, Nothing, Nothing, "max@firma.at"},
+              {"Klein", "Kai", Nothing, "Lync", "Klein", "Kai", Nothing, Nothing, Nothing, Nothing, Nothing, "kai@firma.at"},
+              {"Lang", "Lea", Nothing, "Lync", "Lang", "Lea", Nothing, Nothing, Nothing, Nothing, Nothing, "lea@firma.at"},
+              {"Fax", "Fritz", Nothing, "Fax", "Fax", "Fritz", Nothing, Nothing, Nothing, Nothing, Nothing, "fritz@firma.at"},
               {Nothing, Nothing, "Ende"},
               {"Danach", "Dora"})
         Try
@@ -112,8 +137,8 @@ Public Class ImportPlanTests
             File.Delete(Telefonliste)
         End Try
         Assert.Equal("", Fehlerprotokoll())
-        Assert.Equal("0000003;Neu;Nora;SOLVALIX;SOLVALIX;10", Werte("select pnr, fnam, vnam, dstnrk, orgbezz, perstype from T_FMS_PERSON where pnr not in ('0000001','0000002')"))
-        Assert.Equal("0000001;Huber Eva;;eva@firma.at;;0|0000002;Muster Max;;max@firma.at;Lync;|0000003;Neu Nora;;nora@firma.at;;0",
+        Assert.Equal("0000004;Neu;Nora;SOLVALIX;SOLVALIX;10|0000005;Lang;Lea;SOLVALIX;SOLVALIX;10|0000006;Fax;Fritz;SOLVALIX;SOLVALIX;10", Werte("select pnr, fnam, vnam, dstnrk, orgbezz, perstype from T_FMS_PERSON where pnr not in ('0000001','0000002','0000003') order by pnr"))
+        Assert.Equal("0000001;Huber Eva;;eva@firma.at;;0|0000002;Muster Max;;max@firma.at;Lync;|0000003;Klein Kai;;kai@firma.at;Lync;0|0000004;Neu Nora;;nora@firma.at;;0|0000005;Lang Lea;;lea@firma.at;Lync;0",
                      Werte("select id, klappe, handy, email, hauptnrbez, abteilungsid from T_telvz_vwMitarbeiterErw order by id"))
         Assert.Equal("durch", Meldungen.Last)
     End Sub

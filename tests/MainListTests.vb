@@ -133,7 +133,8 @@ Public Class MainListTests
     Public Sub Rechte_steuern_Verwaltung_Ausweise_und_Liegenschaften()
         Person("0000001", "Huber", "Eva", 10, "dort=Haus A")
         Person("0000002", "Muster", "Max", 10, "dort=Haus B")
-        Ds.ExcecuteNonQuery("insert into T_LIEGENSCHAFT (LIEGID, KBEZ) values ('100001', 'Haus A'), ('100002', 'Haus B')")
+        Person("0000003", "Neu", "Nora", 10, "dort=Haus C")
+        Ds.ExcecuteNonQuery("insert into T_LIEGENSCHAFT (LIEGID, KBEZ) values ('100001', 'Haus A'), ('100002', 'Haus B'), ('100003', 'Haus C')")
         Starte()
         Assert.True(Main.cmsAdd.Enabled)
         Assert.NotNull(Main.dgPers.Columns("colDelete"))
@@ -142,6 +143,7 @@ Public Class MainListTests
 
         Setze("Recht.Personaldatenverwaltung", "500;True;False")
         Setze("Recht.Personaldatenverwaltung.100002", "500;False;False")
+        Setze("Recht.Personaldatenverwaltung.100003", "unlesbar")
         Setze("Recht.PersonaldatenverwaltungAusweis", "9999;False;False")
         Setze("Recht.PersonaldatenverwaltungVirtuellePerson", "500;True;False")
         Starte()

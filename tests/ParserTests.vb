@@ -35,6 +35,7 @@ Public Class ParserTests
         Assert.True(leerErlaubt.Parse(""))
         Assert.True(leerErlaubt.AllowNull)
         Assert.False(New CustomFormatParser("", "#", True).Parse(""))
+        Assert.True(New CustomFormatParser("", "#", True).Parse(Nothing))
     End Sub
 
 End Class
