@@ -91,11 +91,12 @@ Public Class DBLayerAusweis
     End Try
   End Function
 
+  ''' <summary>An empty VorRueckDat (Nothing) stores no expected return date.</summary>
   Public Shared Function SetAusgabeDatum(ds As TORTERIODataSource, Ausgabedatum As Date, autoid As Integer, VorRueckDat As Date, Pnr As String, userId As Integer) As Boolean
     Try
       Dim strSQL As String = "update T_FMS_PERS_AUSWEIS set ausdat = @ausdat, rueckdat = null, vorRueckDat = @vor, chuid = @user, chdat = @jetzt"
       If Pnr <> String.Empty Then strSQL &= ", pnr = @pnr"
-      ds.ExcecuteNonQuery(strSQL & " where autoid = @autoid", ds.GetNewParameter("@ausdat", Datum(Ausgabedatum)), ds.GetNewParameter("@vor", Datum(VorRueckDat)),
+      ds.ExcecuteNonQuery(strSQL & " where autoid = @autoid", ds.GetNewParameter("@ausdat", Datum(Ausgabedatum)), ds.GetNewParameter("@vor", If(VorRueckDat = Nothing, Nothing, Datum(VorRueckDat))),
                           ds.GetNewParameter("@user", userId), ds.GetNewParameter("@jetzt", Now), ds.GetNewParameter("@pnr", Pnr), ds.GetNewParameter("@autoid", autoid))
       InsertHistoryEintrag(ds, Datum(Ausgabedatum), autoid, "Ausgabe", userId)
       Return True

@@ -276,7 +276,7 @@ Public Class FEditAusweis
                     ' The record's issue and expected return dates are written together with the
                     ' current user's id. The local state changes only if this call reports
                     ' success.
-                    If DBLayerAusweis.SetAusgabeDatum(m_ds, dtpAusgabedatum.Value, m_AusweisAutoid, dtpVorrRueckgabedt.Value, "", m_SecProvider.CurrentUser.ID) Then
+                    If DBLayerAusweis.SetAusgabeDatum(m_ds, dtpAusgabedatum.Value, m_AusweisAutoid, If(dtpVorrRueckgabedt.Checked, dtpVorrRueckgabedt.Value, Nothing), "", m_SecProvider.CurrentUser.ID) Then
                         If chkBestaetigung.Checked Then
                             Dim Pnr() As String = {"000000-000-000"}
                             Dim path As String = PlugInManager.ReportsPath

@@ -53,7 +53,16 @@ Public Class FMitarbeitertypenEdit
     Private Sub LoadDaten()
         Try
 
+            Dim alt As DataTable = m_dt
             m_dt = TORTERIO.BLL.FMPerson.GetMitarbeitertypen(m_ds, False, False, "T_FMS_PERSON_TYP")
+            ' Unsaved renames are carried into the reloaded table, so the save still writes them.
+            If alt IsNot Nothing Then
+                For Each row As DataRow In alt.Select("", "", DataViewRowState.ModifiedCurrent)
+                    For Each neu As DataRow In m_dt.Select("ID = " & row("ID"))
+                        neu("bezeichnung") = row("bezeichnung")
+                    Next
+                Next
+            End If
 
             dgMitarbeitertypen.DataSource = m_dt
 

@@ -352,7 +352,7 @@ Partial Public Class ucDetails
             ' Drops null and empty values and sorts by the field.
             Dim dv As New DataView(dt, "Len(" & Field & ")>0", Field, DataViewRowState.CurrentRows)
 
-            ' Any exception is swallowed; a failure after this Clear leaves the combo empty or
+            ' Any exception is shown; a failure after this Clear leaves the combo empty or
             ' partly filled.
             Cmb.Items.Clear()
             For Each dvrow As DataRowView In dv
@@ -361,7 +361,7 @@ Partial Public Class ucDetails
             Next
 
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(ucDetails), "Fehler beim Befüllen der Auswahlliste " & ex.Message, ex)
         End Try
 
     End Sub

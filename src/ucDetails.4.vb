@@ -24,12 +24,17 @@ Partial Public Class ucDetails
           If m_SecPol.AllowWrite AndAlso m_Row.RowState <> DataRowState.Unchanged Then
             If MsgBox("Sie haben Daten verändert die noch nicht gespeichert wurden! Wollen Sie die Daten jetzt speichern?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Speichern...") = MsgBoxResult.Yes Then
               ' The "Yes" answer clicks the save button of the active tab, so the normal save path
-              ' runs; on other tabs no save button is clicked.
+              ' runs; on other tabs the save runs without a click. "No" discards the changes.
               If tabMain.SelectedTab Is tpOverview Then
                 cmdSave.PerformClick()
               ElseIf tabMain.SelectedTab Is tpDetails2 Then
                 cmdSave1.PerformClick()
+              Else
+                cmdSave_Click(cmdSave, EventArgs.Empty)
               End If
+            Else
+              m_Row.RejectChanges()
+              m_Row.CancelEdit()
             End If
           Else
             ' This branch runs when the user may not write or the row is unchanged. The row
@@ -316,14 +321,18 @@ Partial Public Class ucDetails
         If Not pnrOk Then
           MsgBox("Die eingetragene Externe Personalnummer wird bereits verwendet!" & vbCrLf & vbCrLf & "Es konnte nicht gespeichert werden!", MsgBoxStyle.Exclamation)
         Else
-          If UpdatePerson(m_ds, m_Row, cmbPerstyp.SelectedValue, dtpAbwVon.Checked, dtpAbwBis.Checked, dtpEin.Checked, dtpAus.Checked, dtpPensDat.Checked, cmbPerstyp.Visible, dtpGeb.Checked, nud_Beschaeftigungsdauer.Visible) Then
+          Dim personGespeichert As Boolean = UpdatePerson(m_ds, m_Row, cmbPerstyp.SelectedValue, dtpAbwVon.Checked, dtpAbwBis.Checked, dtpEin.Checked, dtpAus.Checked, dtpPensDat.Checked, cmbPerstyp.Visible, dtpGeb.Checked, nud_Beschaeftigungsdauer.Visible)
+          If personGespeichert Then
             m_Row.EndEdit()
             m_Row.AcceptChanges()
             cmdSave.Enabled = False
           End If
+          Dim allesGespeichert As Boolean = personGespeichert
 
           If SpeichernZusaetzlicheDaten(m_ds, m_Row("pnr"), m_Row("dvernr"), tbBemerkung.Text.ToString, tbVorgesetzter.Text.ToString, tbBeschaeftigungsart.Text.ToString, tbMentor.Text.ToString, rohrpostaddr.Text.ToString, cbKeineBelegungNotwendig.Checked) Then
             cmdSaveZusatz.Enabled = False
+          Else
+            allesGespeichert = False
           End If
 
           Dim modus As EnumAusweis = EnumAusweis.Bearbeiten
@@ -335,8 +344,10 @@ Partial Public Class ucDetails
           If InsertUpdateAusweis(m_ds, cmbAusweisnr.Text.ToString.TrimEnd(), tbAnmerkung.Text, modus, True, m_Row("ausweisautoid"), "", "", m_Row("Pnr"), "", False, dtpVorRueckgabedatum.Checked, dtpVorRueckgabedatum.Value) Then
             cmdSaveAusweis.Enabled = False
             ' AcceptChanges marks the row as unchanged so that switching rows does not ask about
-            ' the save again.
-            m_Row.AcceptChanges()
+            ' the save again, once the person itself is saved.
+            If personGespeichert Then m_Row.AcceptChanges()
+          Else
+            allesGespeichert = False
           End If
 
           Dim erinnerungGespeichert As Boolean = False
@@ -347,6 +358,8 @@ Partial Public Class ucDetails
               If row("Erinnerungdt").ToString <> String.Empty Then
                 If UpdateErinnerung(m_ds, row, m_SecProvider.CurrentUser.ID) Then
                   erinnerungGespeichert = True
+                Else
+                  allesGespeichert = False
                 End If
               Else
                 MsgBox("Bitte tragen Sie ein Erinnerungsdatum ein.", MsgBoxStyle.Information)
@@ -357,7 +370,7 @@ Partial Public Class ucDetails
             cmdSaveErinnerung.Enabled = False
           End If
 
-          MsgBox("Speichern erfolgreich", MsgBoxStyle.Information, "Personaldatenverwaltung...")
+          If allesGespeichert Then MsgBox("Speichern erfolgreich", MsgBoxStyle.Information, "Personaldatenverwaltung...")
         End If
       End If
     Catch ex As Exception
@@ -403,6 +416,7 @@ Partial Public Class ucDetails
       Dim fMitarbeitertypen As New FMitarbeitertypenEdit(m_ds)
       fMitarbeitertypen.StartPosition = FormStartPosition.CenterParent
       fMitarbeitertypen.ShowDialog()
+      fMitarbeitertypen.Dispose()
     Catch ex As Exception
       LogHandler.ShowError(GetType(ucDetails), "Fehler beim Mitarbeitertypen bearbeiten" & ex.Message, ex)
     End Try
@@ -415,11 +429,12 @@ Partial Public Class ucDetails
       ' -1 means no card is chosen.
       If cmbAusweisnr.SelectedValue <> -1 Then
         If MsgBox("Wollen Sie die den Ausweis ausgeben?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
-          If SetAusgabeDatum(m_ds, dtpAusgabedatum.Value, cmbAusweisnr.SelectedValue, dtpVorRueckgabedatum.Value, m_Row("pnr"), m_SecProvider.CurrentUser.ID) Then
+          If SetAusgabeDatum(m_ds, dtpAusgabedatum.Value, cmbAusweisnr.SelectedValue, If(dtpVorRueckgabedatum.Checked, dtpVorRueckgabedatum.Value, Nothing), m_Row("pnr"), m_SecProvider.CurrentUser.ID) Then
             ' The issued card id is stored and accepted, so the row does not count as unsaved and
-            ' the save prompt does not appear.
+            ' the save prompt does not appear; unsaved person edits are ended and keep the row unsaved.
+            Dim ungespeichert As Boolean = m_Row.RowState <> DataRowState.Unchanged OrElse m_Row.HasVersion(DataRowVersion.Proposed)
             m_Row("ausweisautoid") = cmbAusweisnr.SelectedValue
-            m_Row.AcceptChanges()
+            If ungespeichert Then m_Row.EndEdit() Else m_Row.AcceptChanges()
             LoadAusweisdaten()
 
             If chkBestaetigung.Checked Then
@@ -474,10 +489,11 @@ Partial Public Class ucDetails
             myreports.RunReport()
           End If
           ' The person no longer holds a card. Accepting the change keeps the row from counting as
-          ' unsaved.
+          ' unsaved, unless the person has unsaved edits; those are ended and keep it unsaved.
+          Dim ungespeichert As Boolean = m_Row.RowState <> DataRowState.Unchanged OrElse m_Row.HasVersion(DataRowVersion.Proposed)
           m_Row("ausweisautoid") = DBNull.Value
 
-          m_Row.AcceptChanges()
+          If ungespeichert Then m_Row.EndEdit() Else m_Row.AcceptChanges()
 
           LoadAusweisdaten()
           MsgBox("Rückgabe erfolgreich", MsgBoxStyle.Information)

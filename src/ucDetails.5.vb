@@ -138,6 +138,7 @@ Partial Public Class ucDetails
 				tmpBild = Image.FromFile(tmpDialog.FileName)
 				Dim ByteImage As Byte()
 				ByteImage = Image2ByteArray(tmpBild, tmpBild.RawFormat)
+				tmpBild.Dispose()
 				' Apostrophes are doubled so a quote in pnr stays inside the SQL string literal,
 				' and CLng turns dvernr into a plain number.
 				Dim selectQuery As String = "select * from T_FMS_PERSON_EXTENDED where pnr='" & Replace(m_Row("pnr").ToString, "'", "''") & "' and dvernr=" & CLng(m_Row("dvernr"))
@@ -204,7 +205,7 @@ Partial Public Class ucDetails
 				' extended columns null. BEXAUSM comes from t_fms_person itself.
 				Dim querystring As String = "SELECT TFMSP.PNR, TFMSP.BEXAUSM, TFMSPE.* from t_fms_person TFMSP
 											LEFT JOIN T_FMS_PERSON_EXTENDED TFMSPE
-											ON  TFMSP.PNR = TFMSPE.PNR
+											ON  TFMSP.PNR = TFMSPE.PNR AND TFMSP.DVERNR = TFMSPE.DVERNR
 											WHERE TFMSP.pnr='" & Replace(m_Row("pnr").ToString, "'", "''") & "' and TFMSP.dvernr=" & CLng(m_Row("dvernr"))
 				Dim tmpResult As DataTable = m_ds.RunQuery(querystring)
 
@@ -285,7 +286,7 @@ Partial Public Class ucDetails
 
 			If fbd.ShowDialog() = Windows.Forms.DialogResult.OK Then
 				' The file name comes from the person's ident.
-				CType(Me.imgPreview.Image, Bitmap).Save(IO.Path.Combine(fbd.SelectedPath, m_Row("ident") & ".gif"))
+				CType(Me.imgPreview.Image, Bitmap).Save(IO.Path.Combine(fbd.SelectedPath, m_Row("ident") & ".gif"), Imaging.ImageFormat.Gif)
 			End If
 
 		Catch ex As Exception
@@ -523,6 +524,7 @@ Partial Public Class ucDetails
 		Try
 			' The control is rebuilt for the current m_Row on every load, replacing the previous
 			' one.
+			If m_ucVirtuelle IsNot Nothing Then m_ucVirtuelle.Dispose()
 			tabVirtuelle.Controls.Clear()
 			m_ucVirtuelle = New ucZuwVirtuellePerson(m_ds, m_Row, m_SecPolVirtuellePerson)
 			m_ucVirtuelle.Dock = DockStyle.Fill
@@ -539,5 +541,6 @@ Partial Public Class ucDetails
 		Dim tmpFBericht As New FBericht(m_ds, m_Row("pnr"))
 		tmpFBericht.StartPosition = FormStartPosition.CenterParent
 		tmpFBericht.ShowDialog()
+		tmpFBericht.Dispose()
 	End Sub
 End Class

@@ -169,7 +169,7 @@ Partial Public Class ucDetails
             auswahl.ShowDialog()
             ' An empty AuswahlString means nothing was chosen, and then nothing is inserted.
             If auswahl.AuswahlString <> String.Empty Then
-                Dim _newREFPNR As String = (auswahl.AuswahlString)
+                Dim _newREFPNR As String = (auswahl.AuswahlString).Trim("'"c)
                 Dim _ins As New InsertUpateManager(m_ds, "T_FMS_PERSON_VIRTUELLE")
                 ' Each insert gets a fresh Guid as its uid, and crdat is local time.
                 _ins.AddDataParameter("uid", System.Guid.NewGuid.ToString)
@@ -226,5 +226,6 @@ Partial Public Class ucDetails
         frm.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
         frm.StartPosition = FormStartPosition.CenterParent
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 End Class

@@ -105,6 +105,7 @@ Partial Class ucZuwVirtuellePerson
         Me.dgPers.AllowUserToDeleteRows = False
         Me.dgPers.AllowUserToOrderColumns = True
         DataGridViewCellStyle11.BackColor = System.Drawing.Color.FromArgb(CType(CType(253, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(223, Byte), Integer))
+        Me.dgPers.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle11
         Me.dgPers.BackgroundColor = System.Drawing.Color.White
         Me.dgPers.BorderStyle = System.Windows.Forms.BorderStyle.None
         DataGridViewCellStyle12.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -114,6 +115,7 @@ Partial Class ucZuwVirtuellePerson
         DataGridViewCellStyle12.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle12.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle12.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgPers.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle12
         Me.dgPers.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgPers, 4)
         DataGridViewCellStyle0.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -123,6 +125,7 @@ Partial Class ucZuwVirtuellePerson
         DataGridViewCellStyle0.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle0.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle0.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgPers.DefaultCellStyle = DataGridViewCellStyle0
         Me.dgPers.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgPers.EnableHeadersVisualStyles = False
         Me.dgPers.Location = New System.Drawing.Point(6, 85)
@@ -136,6 +139,7 @@ Partial Class ucZuwVirtuellePerson
         DataGridViewCellStyle1.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgPers.RowHeadersDefaultCellStyle = DataGridViewCellStyle1
         Me.dgPers.RowHeadersWidth = 25
         Me.dgPers.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgPers.Size = New System.Drawing.Size(1054, 464)

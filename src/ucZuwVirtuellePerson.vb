@@ -230,7 +230,9 @@ Public Class ucZuwVirtuellePerson
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
         Try
             ' Only Modified rows need writing. The grid allows no added rows, and deletes go
-            ' straight to the database.
+            ' straight to the database. The edit of the current row is ended first.
+            dgPers.EndEdit()
+            dgPers.BindingContext(m_dt).EndCurrentEdit()
             For Each row As DataRow In m_dt.Rows
                 If row.RowState = DataRowState.Modified Then
                     FMPersonVirtuelle.UpdateDatenVirtuellePerson(m_ds, row, PlugInManager.Instance.SecurityProvider.CurrentUser.ID)
@@ -315,5 +317,6 @@ Public Class ucZuwVirtuellePerson
         bericht.StartPosition = FormStartPosition.CenterParent
         ' The dialog is modal, so the panel stays blocked until the report closes.
         bericht.ShowDialog()
+        bericht.Dispose()
     End Sub
 End Class

@@ -40,6 +40,7 @@ Public Class AusweisTests
                     End Sub)
                 f.cmdIpaSelect.PerformClick()
                 name = f.tbName.Text
+                f.dtpVorrRueckgabedt.Checked = False
                 f.cmdSave.PerformClick()
                 f.chkBestaetigung.Checked = True
                 f.cmdAusgabe.PerformClick()
@@ -54,6 +55,7 @@ Public Class AusweisTests
         Assert.True(CBool(zeile("zuwpnr")))
         Assert.Equal("Huber Eva", zeile("ident"))
         Assert.Equal(Heute, zeile("ausdat"))
+        Assert.True(IsDBNull(Karte("A-100")("vorRueckDat")))
         Dim bericht = Berichte().Single
         Assert.Equal("Ausgabe Personalausweis", bericht.SelectedReport)
         Assert.Equal(Karte("A-100")("autoid").ToString, bericht.SQLParameters("@AusweisAutoid"))
@@ -118,6 +120,7 @@ Public Class AusweisTests
     <Fact>
     Public Sub Ausweis_in_den_Details_ausgeben_drucken_und_zuruecknehmen()
         Person("0000001", "Huber", "Eva", 10)
+        Person("0000002", "Muster", "Max", 10)
         Ds.ExcecuteNonQuery("insert into T_FMS_PERS_AUSWEIS (ausweisnr, anmerkung) values ('D-1', 'Tor 3')")
         Dim autoid = CInt(Karte("D-1")("autoid"))
         Starte()
@@ -125,10 +128,13 @@ Public Class AusweisTests
         Dim d = Details()
         d.cmbAusweisnr.SelectedValue = autoid
         Assert.Equal("Tor 3", d.tbAnmerkung.Text)
+        d.dtpVorRueckgabedatum.Checked = False
+        d.TextBox1.Text = "Evelyn"
         Klick(d.cmdAusgabe)
         Assert.Equal("", Fehlerprotokoll())
         Assert.Equal({"Wollen Sie die den Ausweis ausgeben?", "Ausgabe erfolgreich"}, Meldungen.ToArray)
         Assert.Equal({"0000001", Heute}, {Karte("D-1")("pnr"), Karte("D-1")("ausdat")})
+        Assert.True(IsDBNull(Karte("D-1")("vorRueckDat")))
         Assert.False(d.cmbAusweisnr.Enabled)
         Assert.False(d.cmdAusgabe.Enabled)
         Dim schein = Berichte().Single
@@ -151,8 +157,11 @@ Public Class AusweisTests
         Berichte().Single.Close()
         Assert.True(d.cmbAusweisnr.Enabled)
         Assert.Equal(-1L, CLng(d.cmbAusweisnr.SelectedValue))
+        Waehle("0000002")
+        Assert.Contains(Meldungen, Function(m) m.Contains("noch nicht gespeichert"))
+        Assert.Equal("Huber Evelyn", Wert("select ident from T_FMS_PERSON where pnr='0000001'"))
         Klick(Main.picReload)
-        Assert.True(IsDBNull(Zeilen().Single()("ausweisautoid")))
+        Assert.True(IsDBNull(Zeilen().First(Function(r) r("pnr") = "0000001")("ausweisautoid")))
         Assert.Equal("D-1:Ausgabe:" & Heute & ",D-1:Rückgabe:" & Heute, Historie())
         Assert.Equal("", Fehlerprotokoll())
     End Sub

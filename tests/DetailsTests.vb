@@ -79,6 +79,15 @@ Public Class DetailsTests
         Assert.Contains(Meldungen, Function(m) m.Contains("noch nicht gespeichert"))
         Assert.Equal("Huber Evelyn", Wert("select ident from T_FMS_PERSON where pnr='0000001'"))
         Assert.Equal("Max", d.TextBox1.Text)
+        d.TextBox1.Text = "Maximilian"
+        Antworte("No")
+        Waehle("0000001")
+        Waehle("0000002")
+        Assert.Equal("Max", d.TextBox1.Text)
+        d.TextBox1.Text = "Maxi"
+        d.tabMain.SelectedTab = d.tabZusatz
+        Waehle("0000001")
+        Assert.Equal("Muster Maxi", Wert("select ident from T_FMS_PERSON where pnr='0000002'"))
         Waehle("5000001")
         Assert.Equal({"tabVirtuelle"}, d.tabMain.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray)
         Assert.Equal("", Fehlerprotokoll())
@@ -138,8 +147,11 @@ Public Class DetailsTests
         Waehle("0000003")
         d.TextBox1.Text = "Anne"
         Klick(d.cmdSave)
-        Assert.Contains("DVNERNR ist ungültig", Meldungen)
+        Assert.Equal("DVNERNR ist ungültig", Meldungen.Last)
         Assert.Equal("Anna", Wert("select vnam from T_FMS_PERSON where pnr='0000003'"))
+        Antworte("No")
+        Waehle("0000002")
+        Assert.Contains("noch nicht gespeichert", Meldungen.Last)
         Assert.Equal("", Fehlerprotokoll())
     End Sub
 
@@ -158,6 +170,8 @@ Public Class DetailsTests
                                                 Dim zeile = Function(id As Integer) f.dgMitarbeitertypen.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("colTypID").Value) = id)
                                                 zeile(30).Cells("colBezeichnung").Value = "Praktikum"
                                                 f.BindingContext(f.dgMitarbeitertypen.DataSource).EndCurrentEdit()
+                                                f.tbMitarbeitertypEdit.Text = "Azubi"
+                                                f.cmdAdd.PerformClick()
                                                 f.cmdSave.PerformClick()
                                                 Dim loeschen = GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                                 loeschen.Invoke(f.dgMitarbeitertypen, {New DataGridViewCellEventArgs(f.dgMitarbeitertypen.Columns("colDelete").Index, zeile(20).Index)})
@@ -166,17 +180,17 @@ Public Class DetailsTests
                                                 f.cmdClose.PerformClick()
                                             End Sub)
         Klick(Details.cmdMitarbeitertypEdit)
-        Assert.Equal({"Mitarbeitertyp muss", "Mitarbeitertypen anlegen", "Speichern erfolgreich", "Wollen Sie", "Mitarbeitertyp kann", "Wollen Sie", "Löschen erfolgreich"},
+        Assert.Equal({"Mitarbeitertyp muss", "Mitarbeitertypen anlegen", "Mitarbeitertypen anlegen", "Speichern erfolgreich", "Wollen Sie", "Mitarbeitertyp kann", "Wollen Sie", "Löschen erfolgreich"},
                      Meldungen.Select(Function(m) String.Join(" ", m.Split(" "c).Take(2))).ToArray)
-        Assert.Equal("10,20,10005,10010,11000,11500", Wert("select group_concat(id) from (select id from T_FMS_PERSON_TYP order by id)"))
+        Assert.Equal("10,20,40,10005,10010,11000,11500", Wert("select group_concat(id) from (select id from T_FMS_PERSON_TYP order by id)"))
         Assert.Equal("", Fehlerprotokoll())
     End Sub
 
     <Fact>
     Public Sub Zusatzdaten_Stunden_und_Rohrpost()
         Person("0000001", "Huber", "Eva", 10, "BEXAUSM=50")
-        Person("0000002", "Muster", "Max", 10)
-        Ds.ExcecuteNonQuery("insert into T_FMS_PERSON_EXTENDED (pnr, dvernr, bemerkung, Rohrpost) values ('0000002', 1, 'alt', 'R-1')")
+        Ds.ExcecuteNonQuery("insert into T_FMS_PERSON (pnr, dvernr, fnam, vnam, ident, perstype) values ('0000002', 2, 'Muster', 'Max', 'Muster Max', 10)")
+        Ds.ExcecuteNonQuery("insert into T_FMS_PERSON_EXTENDED (pnr, dvernr, bemerkung, Rohrpost) values ('0000002', 1, 'andere Stelle', 'R-2'), ('0000002', 2, 'alt', 'R-1')")
         Starte()
         Waehle("0000001")
         Dim d = Details
@@ -204,7 +218,7 @@ Public Class DetailsTests
                                                  f.Close()
                                              End Sub)
         Klick(d.PictureBox1)
-        Assert.Equal("R-1,R-7", adressen)
+        Assert.Equal("R-1,R-2,R-7", adressen)
         Assert.Equal("", Fehlerprotokoll())
     End Sub
 
