@@ -197,6 +197,8 @@ Public Class DBLayer
   ''' </summary>
   Public Shared Function CheckExtPNRExist(ds As TORTERIODataSource, extpnr As String, pnr As String) As Boolean
     Try
+      ' An empty number is free; other persons without one do not use it.
+      If extpnr = String.Empty Then Return True
 
       Dim strSQL As String = "Select * from T_FMS_Person where PNRExtern = '" & SqlText(extpnr) & "' and pnr <> '" & SqlText(pnr) & "'"
       If ds.RunQuery(strSQL).Rows.Count > 0 Then
@@ -480,6 +482,8 @@ Public Class DBLayer
           dr("ZusaetzlicheEmail") = GetEmailFromPNR(ds, dr("zusaetzlichePNR"), False, "")
         End If
       Next
+      ' The filled e-mails are no edit, so the rows stay unchanged and are not saved again.
+      dt.AcceptChanges()
 
       Return dt
     Catch ex As Exception

@@ -106,7 +106,9 @@ Public Class FMitarbeitertypenEdit
         Try
 
             ' Only edited rows are written here, because adding and deleting types are saved
-            ' straight away by their own handlers.
+            ' straight away by their own handlers. The edit of the current row is ended first.
+            dgMitarbeitertypen.EndEdit()
+            BindingContext(m_dt).EndCurrentEdit()
             For Each row As DataRow In m_dt.Rows
                 If row.RowState = DataRowState.Modified Then
                     DBLayer.UpdateMitarbeitertyp(m_ds, row)

@@ -189,10 +189,8 @@ Partial Public Class PersMain
                         dictPnrIdent.Add(pnr, BLL.FMCommon.GetIdentFromPNR(Me.m_datasource, pnr))
                     End If
                 Next
-                Dim dt2 As New DataTable
-                For Each pnr As String In Me.m_listPnr
-                    dt2 = BLL.FMPerson.GetZuweisungenPers(Me.m_datasource, Me.m_listPnr)
-                Next
+                ' One call covers every listed person.
+                Dim dt2 As DataTable = BLL.FMPerson.GetZuweisungenPers(Me.m_datasource, Me.m_listPnr)
                 For Each row As DataRow In dt2.Rows
                     ' Item throws if the query returns a number missing from m_listPnr. The outer
                     ' Catch then keeps the fallback copy from above.

@@ -227,6 +227,8 @@ Public Class BerichtDokumentTests
                                                             End Sub)
         ZelleKlick(d.dgErinnerungen, "colZPNR", 0)
         Assert.Equal(2, gewaehlt)
+        Speichern(d)
+        Assert.Equal(1, Ds.RunQuery("select * from T_FM_HISTORY where BEREICH='Erinnerung'").Rows.Count)
         Assert.Equal("", Fehlerprotokoll())
     End Sub
 

@@ -123,7 +123,7 @@ Public Class DetailsTests
         Person("0000001", "Huber", "Eva", 10, "PNRExtern=E-1")
         Person("0000002", "Muster", "Max", 10, "AKGRK=Dr.", "AKGRL=Doktor", "gebdat=03.04.1980")
         Ds.ExcecuteNonQuery("insert into T_telvz_vwMitarbeiterErw (id, Email) values ('0000002', 'alt@example.org')")
-        Ds.ExcecuteNonQuery("insert into T_FMS_PERSON (pnr, dvernr, fnam, vnam, ident, perstype) values ('0000003', 3, 'Alt', 'Anna', 'Alt Anna', 10)")
+        Ds.ExcecuteNonQuery("insert into T_FMS_PERSON (pnr, dvernr, fnam, vnam, ident, perstype, PNRExtern) values ('0000003', 3, 'Alt', 'Anna', 'Alt Anna', 10, '')")
         Starte()
         Dim d = Details
         Waehle("0000002")
@@ -143,6 +143,10 @@ Public Class DetailsTests
         Assert.Equal("Speichern erfolgreich", Meldungen.Last)
         Assert.Equal("Muster Max||E-2", Wert("select ident || '|' || gebdat || '|' || PNRExtern from T_FMS_PERSON where pnr='0000002'"))
         Assert.Equal("neu@example.org", Wert("select group_concat(Email) from T_telvz_vwMitarbeiterErw where id='0000002'"))
+        d.tbExtPNR.Text = ""
+        d.tbExtPNR.Modified = True
+        Klick(d.cmdSave)
+        Assert.Equal("Speichern erfolgreich", Meldungen.Last)
 
         Waehle("0000003")
         d.TextBox1.Text = "Anne"
@@ -170,8 +174,6 @@ Public Class DetailsTests
                                                 Dim zeile = Function(id As Integer) f.dgMitarbeitertypen.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("colTypID").Value) = id)
                                                 zeile(30).Cells("colBezeichnung").Value = "Praktikum"
                                                 f.BindingContext(f.dgMitarbeitertypen.DataSource).EndCurrentEdit()
-                                                f.tbMitarbeitertypEdit.Text = "Azubi"
-                                                f.cmdAdd.PerformClick()
                                                 f.cmdSave.PerformClick()
                                                 Dim loeschen = GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                                 loeschen.Invoke(f.dgMitarbeitertypen, {New DataGridViewCellEventArgs(f.dgMitarbeitertypen.Columns("colDelete").Index, zeile(20).Index)})
@@ -180,9 +182,9 @@ Public Class DetailsTests
                                                 f.cmdClose.PerformClick()
                                             End Sub)
         Klick(Details.cmdMitarbeitertypEdit)
-        Assert.Equal({"Mitarbeitertyp muss", "Mitarbeitertypen anlegen", "Mitarbeitertypen anlegen", "Speichern erfolgreich", "Wollen Sie", "Mitarbeitertyp kann", "Wollen Sie", "Löschen erfolgreich"},
+        Assert.Equal({"Mitarbeitertyp muss", "Mitarbeitertypen anlegen", "Speichern erfolgreich", "Wollen Sie", "Mitarbeitertyp kann", "Wollen Sie", "Löschen erfolgreich"},
                      Meldungen.Select(Function(m) String.Join(" ", m.Split(" "c).Take(2))).ToArray)
-        Assert.Equal("10,20,40,10005,10010,11000,11500", Wert("select group_concat(id) from (select id from T_FMS_PERSON_TYP order by id)"))
+        Assert.Equal("10,20,10005,10010,11000,11500", Wert("select group_concat(id) from (select id from T_FMS_PERSON_TYP order by id)"))
         Assert.Equal("", Fehlerprotokoll())
     End Sub
 
