@@ -83,6 +83,16 @@ Public Class ImportPlanTests
         End Try
         Assert.Equal("", Fehlerprotokoll())
         Assert.Equal(498, CInt(Ds.GetValue("select count(*) from T_FM_BELEGKOSTEN_PERS where kosten_id='K200'")))
+
+        ' Bricht der Import an einer Zeile ohne Nummer ab, bleiben die Tabellen wie sie waren.
+        Mappe(Mappe1, {"Kopf"}, {"Gruppe K300 Neu"}, {"x", "y", Nothing, Nothing, "Ohne", "Nummer", "01.01.2020"})
+        Try
+            Main.cmnSOLDERIOImport.PerformClick()
+        Finally
+            File.Delete(Mappe1)
+        End Try
+        Assert.Contains("Fehler beim Datenimport", Fehlerprotokoll())
+        Assert.Equal(498, CInt(Ds.GetValue("select count(*) from T_FM_BELEGKOSTEN_PERS where kosten_id='K200'")))
     End Sub
 
     <Fact>
