@@ -42,6 +42,15 @@ Public Class ImportPlanTests
         item.PerformClick()
     End Sub
 
+    ''' <summary>Klickt den Import wie <see cref="Menue"/> und löscht danach die Arbeitsmappe.</summary>
+    Private Shared Sub Importiere(datei As String, item As ToolStripItem)
+        Try
+            Menue(item)
+        Finally
+            File.Delete(datei)
+        End Try
+    End Sub
+
     Private Function Werte(sql As String) As String
         Return String.Join("|", Ds.RunQuery(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join(";", r.ItemArray)))
     End Function
@@ -76,21 +85,13 @@ Public Class ImportPlanTests
         ' Ein Blatt, das alle 500 gelesenen Zeilen füllt, endet nach der letzten.
         Mappe(Mappe1, New Object()() {New Object() {"Kopf"}, New Object() {"Gruppe K200 Voll"}}.Concat(
               Enumerable.Range(1, 498).Select(Function(n) New Object() {"x", "y", Nothing, 5000 + n, "Name", "Vorname", "01.01.2020"})).ToArray)
-        Try
-            Main.cmnSOLDERIOImport.PerformClick()
-        Finally
-            File.Delete(Mappe1)
-        End Try
+        Importiere(Mappe1, Main.cmnSOLDERIOImport)
         Assert.Equal("", Fehlerprotokoll())
         Assert.Equal(498, CInt(Ds.GetValue("select count(*) from T_FM_BELEGKOSTEN_PERS where kosten_id='K200'")))
 
         ' Bricht der Import an einer Zeile ohne Nummer ab, bleiben die Tabellen wie sie waren.
         Mappe(Mappe1, {"Kopf"}, {"Gruppe K300 Neu"}, {"x", "y", Nothing, Nothing, "Ohne", "Nummer", "01.01.2020"})
-        Try
-            Main.cmnSOLDERIOImport.PerformClick()
-        Finally
-            File.Delete(Mappe1)
-        End Try
+        Importiere(Mappe1, Main.cmnSOLDERIOImport)
         Assert.Contains("Fehler beim Datenimport", Fehlerprotokoll())
         Assert.Equal(498, CInt(Ds.GetValue("select count(*) from T_FM_BELEGKOSTEN_PERS where kosten_id='K200'")))
     End Sub
@@ -115,11 +116,7 @@ Public Class ImportPlanTests
 
         ' Bricht der Import an einer Zeile ohne Nummer ab, bleiben die Kostenstellen wie sie waren.
         Mappe(Mappe2, {"Kopf"}, {"Gruppe 500"}, {7, "y"})
-        Try
-            Menue(Main.SOLDERIOImport2ToolStripMenuItem)
-        Finally
-            File.Delete(Mappe2)
-        End Try
+        Importiere(Mappe2, Main.SOLDERIOImport2ToolStripMenuItem)
         Assert.Contains("Fehler beim Datenimport", Fehlerprotokoll())
         Assert.Equal("0004711;101200|2345678;7300", Werte("select pnr, kosten_id from T_FM_BELEGKOSTEN_PERS order by pnr"))
     End Sub
