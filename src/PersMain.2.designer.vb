@@ -30,7 +30,7 @@ Partial Class PersMain
   Friend WithEvents KopierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents cmbAbteilung As System.Windows.Forms.ComboBox
   Friend WithEvents Label1 As System.Windows.Forms.Label
-  Friend WithEvents dtp1 As System.Windows.Forms.DateTimePicker
+  Friend WithEvents dtpFilterDatum As System.Windows.Forms.DateTimePicker
   Friend WithEvents cmbAuswahl As System.Windows.Forms.ComboBox
   Friend WithEvents chkFilter As System.Windows.Forms.CheckBox
   Friend WithEvents pNormal As System.Windows.Forms.Panel

@@ -113,7 +113,7 @@ Partial Public Class [PersMain]
         AddHandler TORTERIO.SessionService.SessionValueChanged, AddressOf OnSessionValueChanged
     End Sub
 
-    Public Sub LIGMan_OnLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Public Sub PersMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The steps run in a fixed order. Any exception skips every remaining step and leaves the
         ' screen partly initialized.
         Try
@@ -121,7 +121,7 @@ Partial Public Class [PersMain]
             m_pluginmanager = Me.PlugInManager
 
             ' Requires ContainerForm to be set by the time Load runs.
-            AddHandler CType(Me, IPlugIn).ContainerForm.FormClosing, AddressOf ContainerFormClosing
+            AddHandler ContainerForm.FormClosing, AddressOf ContainerFormClosing
             AddHandler XMLProject.ActiveProjectChanged, AddressOf ActiveProjectChanged
 
             ' Must run before the document setup below, which uses m_datasource.
@@ -139,7 +139,7 @@ Partial Public Class [PersMain]
 
             LoadStruktur()
             ApplyRights()
-            LoadCombo()
+            LoadComboAbteilung()
             LoadComboFilter()
             ' Built after the rights and combos are loaded and placed in the right panel, filling
             ' it.
@@ -158,10 +158,10 @@ Partial Public Class [PersMain]
 
             ' The handler is already attached here, so either assignment below raises
             ' cmbPerstypen_SelectedIndexChanged. The cast requires the combo's DataSource to be a
-            ' DataTable. DOC_WID_ITEM is chosen only when exactly one row has ID 10; otherwise -1
+            ' DataTable. 10 is chosen only when exactly one row has ID 10; otherwise -1
             ' leaves no entry selected.
             If CType(cmbPerstypen.DataSource, DataTable).Select("ID=10").Count = 1 Then
-                cmbPerstypen.SelectedValue = DOC_WID_ITEM
+                cmbPerstypen.SelectedValue = 10
             Else
                 cmbPerstypen.SelectedValue = -1
             End If

@@ -34,9 +34,8 @@ Partial Public Class PersMain
     Private Sub ApplyRights()
         Try
 
-            ' A lower GroupLevel means more rights. DOC_WID_ITEMZeugnis (100) serves here as the
-            ' rights threshold and in LoadStruktur as a column width, so changing it changes both.
-            If m_SecPolicy.GroupLevel <= PersMain.DOC_WID_ITEMZeugnis Then
+            ' A lower GroupLevel means more rights; 100 is the rights threshold.
+            If m_SecPolicy.GroupLevel <= 100 Then
                 cmdVerwaltung.Visible = True
                 cmnSOLDERIOImport.Enabled = True
                 cmnuDatenimport.Enabled = False
@@ -63,14 +62,13 @@ Partial Public Class PersMain
             ' A level of 9999 or higher removes the ID card tab completely. Below that, the import
             ' menu is shown only at level 100 or lower.
             If m_SecPolicyAusweis.GroupLevel < 9999 Then
-                If m_SecPolicyAusweis.GroupLevel <= PersMain.DOC_WID_ITEMZeugnis Then
+                If m_SecPolicyAusweis.GroupLevel <= 100 Then
                     cmnuDatenimport.Visible = True
                 End If
             Else
-                Dim selTab As TabPage = TabControl1.TabPages("tabAusweis")
-                TabControl1.TabPages.Remove(selTab)
+                TabControl1.TabPages.Remove(TabControl1.TabPages("tabAusweis"))
             End If
-            If m_SecPolicyVirtuellePerson.GroupLevel <= PersMain.DOC_WID_ITEMZeugnis Then
+            If m_SecPolicyVirtuellePerson.GroupLevel <= 100 Then
                 cmnuVirtuellePersonAdd.Enabled = True
                 cmnuVirtuellePersonAdd.Visible = True
                 cmnuVirtuellePersonEdit.Enabled = True
@@ -117,9 +115,9 @@ Partial Public Class PersMain
 
         ContainerFormMenu.Visible = False
 
-        ' The container form gets 10 (DOC_WID_ITEM) more width and 30 more height than the
+        ' The container form gets 10 more width and 30 more height than the
         ' control's minimum. A minimum of 600 x 400 gives 610 x 430.
-        ContainerForm.MinimumSize = New Size(Me.MinimumSize.Width + PersMain.DOC_WID_ITEM, Me.MinimumSize.Height + 30)
+        ContainerForm.MinimumSize = New Size(Me.MinimumSize.Width + 10, Me.MinimumSize.Height + 30)
         ContainerForm.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
 
         ' Only the columns built in LoadStruktur appear. Fields in the data source without a
@@ -214,7 +212,7 @@ Partial Public Class PersMain
                 ' The height keeps the photo's aspect ratio at a fixed width of 2.5 drawing units.
                 ' A 200 x 300 image gives 2.5 / 200 * 300 = 3.75 units. The results are Integer,
                 ' so they are rounded.
-                Dim ImgHeigth As Integer = aDoc.TransformDist2d(2.5 / aImage.Width * aImage.Height, 0)
+                Dim ImgHeight As Integer = aDoc.TransformDist2d(2.5 / aImage.Width * aImage.Height, 0)
                 Dim shadow As Integer = aDoc.TransformDist2d(0.3, 0)
                 ' The 0.3 unit offset moves the frame and photo down and to the right of the
                 ' element's point.
@@ -230,12 +228,12 @@ Partial Public Class PersMain
                 ' The five fills must run from outer to inner. Each one is 1 unit smaller on every
                 ' side, so only a 1-unit ring of each colour stays visible. With ImgWidth 100 the
                 ' widths are 110, 108, 106, 104 and 102, and the image covers the middle 100.
-                e.Graphics.FillRectangle(Brushes.Brown, newPoint.X - 5 * factor, newPoint.Y - 5 * factor, ImgWidth + 10 * factor, ImgHeigth + 10 * factor)
-                e.Graphics.FillRectangle(Brushes.BurlyWood, newPoint.X - 4 * factor, newPoint.Y - 4 * factor, ImgWidth + 8 * factor, ImgHeigth + 8 * factor)
-                e.Graphics.FillRectangle(Brushes.LightYellow, newPoint.X - 3 * factor, newPoint.Y - 3 * factor, ImgWidth + 6 * factor, ImgHeigth + 6 * factor)
-                e.Graphics.FillRectangle(Brushes.BurlyWood, newPoint.X - 2 * factor, newPoint.Y - 2 * factor, ImgWidth + 4 * factor, ImgHeigth + 4 * factor)
-                e.Graphics.FillRectangle(Brushes.Brown, newPoint.X - 1 * factor, newPoint.Y - 1 * factor, ImgWidth + 2 * factor, ImgHeigth + 2 * factor)
-                e.Graphics.DrawImage(aImage, newPoint.X, newPoint.Y, ImgWidth, ImgHeigth)
+                e.Graphics.FillRectangle(Brushes.Brown, newPoint.X - 5 * factor, newPoint.Y - 5 * factor, ImgWidth + 10 * factor, ImgHeight + 10 * factor)
+                e.Graphics.FillRectangle(Brushes.BurlyWood, newPoint.X - 4 * factor, newPoint.Y - 4 * factor, ImgWidth + 8 * factor, ImgHeight + 8 * factor)
+                e.Graphics.FillRectangle(Brushes.LightYellow, newPoint.X - 3 * factor, newPoint.Y - 3 * factor, ImgWidth + 6 * factor, ImgHeight + 6 * factor)
+                e.Graphics.FillRectangle(Brushes.BurlyWood, newPoint.X - 2 * factor, newPoint.Y - 2 * factor, ImgWidth + 4 * factor, ImgHeight + 4 * factor)
+                e.Graphics.FillRectangle(Brushes.Brown, newPoint.X - 1 * factor, newPoint.Y - 1 * factor, ImgWidth + 2 * factor, ImgHeight + 2 * factor)
+                e.Graphics.DrawImage(aImage, newPoint.X, newPoint.Y, ImgWidth, ImgHeight)
 
                 ' Put back the untouched clone so the rotation for this person does not stack onto
                 ' the next one or carry into later drawing on the same Graphics.
@@ -246,54 +244,54 @@ Partial Public Class PersMain
 
     Private Sub LoadStruktur()
         Try
-            AddTextboxColumnToDG(Me.dgPers, "colpnr", "PNR", "pnr", PersMain.DOC_WID_ITEM, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "coldvernr", "DVNR", "dvernr", PersMain.DOC_WID_ITEM, 64, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colident", "Name", "ident", PersMain.DOC_WID_ITEM, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colKname", "Kürzel", "knam", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colpnr", "PNR", "pnr", 10, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "coldvernr", "DVNR", "dvernr", 10, 64, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colident", "Name", "ident", 10, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colKname", "Kürzel", "knam", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
 
             Dim col4 As New TORTERIO_LinkColumn
             col4.DataPropertyName = "anzahlDokumente"
             col4.Name = "colDokumente"
-            col4.Width = PersMain.DOC_WID_ITEMBescheinigung
+            col4.Width = 110
             col4.HeaderText = "Dokumente"
             col4.SortMode = DataGridViewColumnSortMode.Automatic
             Me.dgPers.Columns.Add(col4)
 
-            AddTextboxColumnToDG(Me.dgPers, "colemail", "Email", "email", PersMain.DOC_WID_ITEM, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colhandy", "Handy", "handy", PersMain.DOC_WID_ITEM, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colHauptnr", "Hauptnr.", "hauptnrbez", PersMain.DOC_WID_ITEM, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colklappe", "Klappe", "klappe", PersMain.DOC_WID_ITEM, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colfax", "Fax", "fax", PersMain.DOC_WID_ITEM, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colDsntr", "DstNr.", "dstnr", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colDsntrz", "zugew. DstNr.", "dstnrz", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colemail", "Email", "email", 10, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colhandy", "Handy", "handy", 10, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colHauptnr", "Hauptnr.", "hauptnrbez", 10, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colklappe", "Klappe", "klappe", 10, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colfax", "Fax", "fax", 10, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colDsntr", "DstNr.", "dstnr", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colDsntrz", "zugew. DstNr.", "dstnrz", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
 
-            AddTextboxColumnToDG(Me.dgPers, "colDsntrk", "Dst. Bez.", "dstnrk", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colDsntrzk", "zugew. Dst. Bez.", "dstnrzk", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            Me.AddTextboxColumnToDG(Me.dgPers, "colOrgbez", "Organisation", "orgbez", DOC_WID_ITEM, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            Me.AddTextboxColumnToDG(Me.dgPers, "colOrgbezz", "zugew. Organisation", "orgbezz", DOC_WID_ITEM, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colDsntrk", "Dst. Bez.", "dstnrk", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colDsntrzk", "zugew. Dst. Bez.", "dstnrzk", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            Me.AddTextboxColumnToDG(Me.dgPers, "colOrgbez", "Organisation", "orgbez", 10, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            Me.AddTextboxColumnToDG(Me.dgPers, "colOrgbezz", "zugew. Organisation", "orgbezz", 10, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
 
-            AddTextboxColumnToDG(Me.dgPers, "colZugewKurz", "Zugew. Kurz", "ZUGEWKURZ", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colZugewLang", "Zugew. Lang", "ZUGEWLANG", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colExtPNR", "ExtPNR", "extPNR", PersMain.DOC_WID_ITEM, 130, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colABWVONGrund", "Abw. Grund", "DPOABWE", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colABWVON", "Abwesend von", "ABWVON", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colABWBIS", "Abwesend bis", "ABWBIS", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colEINDAT", "Eintritts- datum", "EINDAT", PersMain.DOC_WID_ITEM, 85, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colAUSDAT", "Austritts- datum", "AUSDAT", PersMain.DOC_WID_ITEM, 85, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colPENSDT", "Pensions- antrittsdatum", "PENSDT", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colZugewKurz", "Zugew. Kurz", "ZUGEWKURZ", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colZugewLang", "Zugew. Lang", "ZUGEWLANG", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colExtPNR", "ExtPNR", "extPNR", 10, 130, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colABWVONGrund", "Abw. Grund", "DPOABWE", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colABWVON", "Abwesend von", "ABWVON", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colABWBIS", "Abwesend bis", "ABWBIS", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colEINDAT", "Eintritts- datum", "EINDAT", 10, 85, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colAUSDAT", "Austritts- datum", "AUSDAT", 10, 85, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colPENSDT", "Pensions- antrittsdatum", "PENSDT", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
             ' The room columns exist only with read rights on occupancy, so code that looks them
             ' up by name must allow for them being absent.
             If Me.m_SecPolicyBelegung.AllowRead Then
-                AddTextboxColumnToDG(Me.dgPers, "colBELEG_TUERSNR", "Raum Nr", "TUERSNR", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+                AddTextboxColumnToDG(Me.dgPers, "colBELEG_TUERSNR", "Raum Nr", "TUERSNR", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
                 Call FMCommon.AddCheckboxColumnToDG(Me.dgPers, "colBELEG_PersExt_keineBelegungNotwendig", "Keine Belegung Notwendig", "keineBelegungNotwendig", 50, DataGridViewAutoSizeColumnsMode.None, True, True, False)
 
-                AddTextboxColumnToDG(Me.dgPers, "colBELEG_RNUTZ", "Raum Nutzung", "NUTZUNG", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-                AddTextboxColumnToDG(Me.dgPers, "colBELEG_RTYP", "Raumtyp", "RAUM_TYP", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-                AddTextboxColumnToDG(Me.dgPers, "colBELEG_BELLIEG", "Liegenschaft", "BELEG_Wirtschaftskoerper", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-                AddTextboxColumnToDG(Me.dgPers, "colBELEG_BELOBJ", "Objekt", "BELEG_ObjektName", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-                AddTextboxColumnToDG(Me.dgPers, "colBELEG_BELGES", "Geschoss", "BELEG_GeschossName", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-                AddTextboxColumnToDG(Me.dgPers, "colBELEG_ABTNAME", "Bel. Abteilung", "ABT_NAME", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-                AddTextboxColumnToDG(Me.dgPers, "colBELEG_ABTNAME_LANG", "Bel. Abteilung lang", "ABT_NAME_LANG", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+                AddTextboxColumnToDG(Me.dgPers, "colBELEG_RNUTZ", "Raum Nutzung", "NUTZUNG", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+                AddTextboxColumnToDG(Me.dgPers, "colBELEG_RTYP", "Raumtyp", "RAUM_TYP", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+                AddTextboxColumnToDG(Me.dgPers, "colBELEG_BELLIEG", "Liegenschaft", "BELEG_Wirtschaftskoerper", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+                AddTextboxColumnToDG(Me.dgPers, "colBELEG_BELOBJ", "Objekt", "BELEG_ObjektName", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+                AddTextboxColumnToDG(Me.dgPers, "colBELEG_BELGES", "Geschoss", "BELEG_GeschossName", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+                AddTextboxColumnToDG(Me.dgPers, "colBELEG_ABTNAME", "Bel. Abteilung", "ABT_NAME", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+                AddTextboxColumnToDG(Me.dgPers, "colBELEG_ABTNAME_LANG", "Bel. Abteilung lang", "ABT_NAME_LANG", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
 
                 For Each dgCol As DataGridViewColumn In Me.dgPers.Columns
                     ' This runs right after the room columns are added, so it hides only them. It
@@ -305,10 +303,10 @@ Partial Public Class PersMain
                 Next
             End If
 
-            AddTextboxColumnToDG(Me.dgPers, "colPersExt_Rohrpost", "Rohrpost", "Rohrpost", PersMain.DOC_WID_ITEM, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colPersExt_Beschaeftigungsart", "Beschaeftigungsart", "Beschaeftigungsart", PersMain.DOC_WID_ITEM, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colPersExt_Rohrpost", "Rohrpost", "Rohrpost", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colPersExt_Beschaeftigungsart", "Beschaeftigungsart", "Beschaeftigungsart", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
 
-            AddTextboxColumnToDG(Me.dgPers, "colBelegKosten_Kostenstellen", "Kostenstelle(n)", "Kostenstellen", PersMain.DOC_WID_ITEM, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colBelegKosten_Kostenstellen", "Kostenstelle(n)", "Kostenstellen", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
 
 
             ' This loop covers every column added so far. colBelegKosten_Kostenstellen matches
@@ -319,8 +317,8 @@ Partial Public Class PersMain
                 End If
             Next
 
-            AddTextboxColumnToDG(Me.dgPers, "colTitel", "ATITK", "ATITK", PersMain.DOC_WID_ITEM, PersMain.DOC_WID_ITEMZeugnis, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
-            AddTextboxColumnToDG(Me.dgPers, "colPersTyp", "Mitarbeitertyp", "PerstypeBez", PersMain.DOC_WID_ITEM, 160, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colTitel", "ATITK", "ATITK", 10, 100, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
+            AddTextboxColumnToDG(Me.dgPers, "colPersTyp", "Mitarbeitertyp", "PerstypeBez", 10, 160, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
 
 
             ' The keys are stored in lower case. A column renamed above also needs its key renamed

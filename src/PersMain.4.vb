@@ -108,7 +108,7 @@ Partial Public Class PersMain
             ' "where 1=1" lets every optional filter below start with "and".
             strSql &= "where 1=1" & vbNewLine
 
-            If dtp1.Value.ToString <> String.Empty AndAlso chkFilter.Checked Then
+            If dtpFilterDatum.Value.ToString <> String.Empty AndAlso chkFilter.Checked Then
                 ' Only an operator that exactly matches one of the list entries goes into the SQL.
                 ' Any other text aborts the load, and the outer handler shows the error message.
                 Dim idxOperator As Integer = cmbGTLT.FindStringExact(cmbGTLT.Text)
@@ -119,15 +119,15 @@ Partial Public Class PersMain
                 If cmbAuswahl.Text = "Austrittsdatum" Then
                     ' The length check keeps empty date fields out of the comparison. Style 103
                     ' reads the text as dd/mm/yyyy.
-                    strSql &= "and len(fms.ausdat) > 0  and convert(date,fms.AUSDAT,103) " & strOperator & " convert(date,'" & dtp1.Value.ToString & "',103)" & vbNewLine
+                    strSql &= "and len(fms.ausdat) > 0  and convert(date,fms.AUSDAT,103) " & strOperator & " convert(date,'" & dtpFilterDatum.Value.ToString & "',103)" & vbNewLine
                 ElseIf cmbAuswahl.Text = "Eintrittsdatum" Then
-                    strSql &= "and len(fms.eindat) > 0  and convert(date,fms.eindat,103) " & strOperator & " convert(date,'" & dtp1.Value.ToString & "',103)" & vbNewLine
+                    strSql &= "and len(fms.eindat) > 0  and convert(date,fms.eindat,103) " & strOperator & " convert(date,'" & dtpFilterDatum.Value.ToString & "',103)" & vbNewLine
                 ElseIf cmbAuswahl.Text = "Pensionsantritt" Then
-                    strSql &= "and len(fms.pensdt) > 0  and convert(date,fms.penSDT,103) " & strOperator & " convert(date,'" & dtp1.Value.ToString & "',103)" & vbNewLine
+                    strSql &= "and len(fms.pensdt) > 0  and convert(date,fms.penSDT,103) " & strOperator & " convert(date,'" & dtpFilterDatum.Value.ToString & "',103)" & vbNewLine
                 ElseIf cmbAuswahl.Text = "Abwesend von" Then
-                    strSql &= "and len(fms.AbwVon) > 0  and convert(date,fms.AbwVon,103) " & strOperator & " convert(date,'" & dtp1.Value.ToString & "',103)" & vbNewLine
+                    strSql &= "and len(fms.AbwVon) > 0  and convert(date,fms.AbwVon,103) " & strOperator & " convert(date,'" & dtpFilterDatum.Value.ToString & "',103)" & vbNewLine
                 ElseIf cmbAuswahl.Text = "Abwesend bis" Then
-                    strSql &= "and len(fms.AbwBis) > 0  and convert(date,fms.AbwBis,103) " & strOperator & "convert(date,'" & dtp1.Value.ToString & "',103)" & vbNewLine
+                    strSql &= "and len(fms.AbwBis) > 0  and convert(date,fms.AbwBis,103) " & strOperator & "convert(date,'" & dtpFilterDatum.Value.ToString & "',103)" & vbNewLine
                 End If
             End If
 
@@ -157,9 +157,8 @@ Partial Public Class PersMain
             strSql &= "order by sortIdent,fms.pnr,dvernr" & vbNewLine
 
             m_Pers = m_datasource.RunQuery(strSql)
-            ' Site filtering runs only for a GroupLevel above 100, the value of
-            ' DOC_WID_ITEMZeugnis.
-            If m_SecPolicy.GroupLevel > DOC_WID_ITEMZeugnis Then
+            ' Site filtering runs only for a GroupLevel above 100.
+            If m_SecPolicy.GroupLevel > 100 Then
 
                 ' Rows are collected first and removed after the loop, because removing from
                 ' m_Pers.Rows while enumerating it would break the enumeration.

@@ -99,8 +99,7 @@ Partial Public Class PersMain
                     ' Company types 10005 and 10010 get no rights report.
                     If Not (lv("perstype") = "10005" Or lv("perstype") = "10010") Then
                         Dim Groupname() As String = {"000000-000-000"}
-                        Dim ReportToolPath = TORTERIO.PlugInLib.PlugInManager.ReportsPath
-                        Dim rptViewer As TORTERIO.BLL.DRARALIO.FReports = New TORTERIO.BLL.DRARALIO.FReports(ReportToolPath, "PERSDirekt", Groupname, m_datasource.Connection,
+                        Dim rptViewer As TORTERIO.BLL.DRARALIO.FReports = New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "PERSDirekt", Groupname, m_datasource.Connection,
                                                                 "", m_SecProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Direkt)
 
                         rptViewer.Filter = FReports.FilterScope.nach_selectioncriteria
@@ -118,8 +117,7 @@ Partial Public Class PersMain
                     ' This block matches the one above except for the report name.
                     If Not (lv("perstype") = "10005" Or lv("perstype") = "10010") Then
                         Dim Groupname() As String = {"000000-000-000"}
-                        Dim ReportToolPath = TORTERIO.PlugInLib.PlugInManager.ReportsPath
-                        Dim rptViewer As TORTERIO.BLL.DRARALIO.FReports = New TORTERIO.BLL.DRARALIO.FReports(ReportToolPath, "PERSDirekt", Groupname, m_datasource.Connection,
+                        Dim rptViewer As TORTERIO.BLL.DRARALIO.FReports = New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "PERSDirekt", Groupname, m_datasource.Connection,
                                                                 "", m_SecProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Direkt)
 
                         rptViewer.Filter = FReports.FilterScope.nach_selectioncriteria
@@ -222,7 +220,7 @@ Partial Public Class PersMain
     End Sub
 #End Region
 
-    Private Sub chlBelegDaten_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkBelegDaten.CheckedChanged
+    Private Sub chkBelegDaten_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkBelegDaten.CheckedChanged
 
         For Each Lcol As DataGridViewColumn In Me.dgPers.Columns
             ' Columns are matched by name pattern, so any column named colBELEG_ follows this
@@ -247,12 +245,12 @@ Partial Public Class PersMain
             ' The checkbox column is bound to zuwpnr and shows whether the card is assigned to a
             ' person.
             AddCheckboxColumnToDG(dgAusweis, "colZuw", "Pers. Zuweisung", "zuwpnr", 70, DataGridViewAutoSizeColumnsMode.None, True, True, False)
-            FMCommon.AddTextboxColumnToDG(dgAusweis, "colAusweisnr", "Nr.", "ausweisnr", DOC_WID_ITEM, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            FMCommon.AddTextboxColumnToDG(dgAusweis, "colDienststelle", "Dienststelle", "dienststelle", DOC_WID_ITEM, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            FMCommon.AddTextboxColumnToDG(dgAusweis, "colIdent", "Name", "ident", DOC_WID_ITEM, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            FMCommon.AddTextboxColumnToDG(dgAusweis, "colGebDat", "Geburtsdatum", "gebdat", DOC_WID_ITEM, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            FMCommon.AddTextboxColumnToDG(dgAusweis, "colAusDat", "Ausgabedatum", "ausdat", DOC_WID_ITEM, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            FMCommon.AddTextboxColumnToDG(dgAusweis, "colRucekgabedatum", "Rückdatum", "rueckdat", DOC_WID_ITEM, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colAusweisnr", "Nr.", "ausweisnr", 10, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colDienststelle", "Dienststelle", "dienststelle", 10, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colIdent", "Name", "ident", 10, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colGebDat", "Geburtsdatum", "gebdat", 10, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colAusDat", "Ausgabedatum", "ausdat", 10, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            FMCommon.AddTextboxColumnToDG(dgAusweis, "colRucekgabedatum", "Rückdatum", "rueckdat", 10, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 
             AddEditColumnToDG(dgAusweis)
 
@@ -344,7 +342,7 @@ Partial Public Class PersMain
     ''' A right-click selects the clicked row first. cmnEditAusweis_Click edits SelectedRows(0), so
     ''' this makes the menu act on the row under the mouse.
     ''' </summary>
-    Private Sub dgInv_CellContextMenuStripNeeded(sender As Object, e As DataGridViewCellContextMenuStripNeededEventArgs) Handles dgAusweis.CellContextMenuStripNeeded
+    Private Sub dgAusweis_CellContextMenuStripNeeded(sender As Object, e As DataGridViewCellContextMenuStripNeededEventArgs) Handles dgAusweis.CellContextMenuStripNeeded
         Try
             If e.RowIndex >= 0 Then
                 dgAusweis.Rows(e.RowIndex).Selected = True
@@ -356,7 +354,7 @@ Partial Public Class PersMain
     End Sub
 #End Region
 
-    Private Sub LoadCombo()
+    Private Sub LoadComboAbteilung()
         Try
             Dim dt As DataTable = DBLayer.GetDistinctDstnrk(m_datasource)
             Dim row As DataRow = dt.NewRow()
@@ -417,16 +415,15 @@ Partial Public Class PersMain
 
     Private Sub cmsAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmsAdd.Click
         Try
-            Dim ersatzteilErsetzen As New FPersAdd(m_datasource)
-            ersatzteilErsetzen.StartPosition = FormStartPosition.CenterParent
-            Dim lDlgres As DialogResult = ersatzteilErsetzen.ShowDialog()
+            Dim persAddDialog As New FPersAdd(m_datasource)
+            persAddDialog.StartPosition = FormStartPosition.CenterParent
 
-            If lDlgres = System.Windows.Forms.DialogResult.OK Then
+            If persAddDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 
                 ' The data is reloaded before the search, so the new person's row exists when it
                 ' is located by the PNR entered in the dialog.
                 LoadData()
-                SucheZeileUndMarkiere(dgPers, ersatzteilErsetzen.tbPNR.Text, "")
+                SucheZeileUndMarkiere(dgPers, persAddDialog.tbPNR.Text, "")
 
             End If
 
@@ -483,7 +480,7 @@ Partial Public Class PersMain
         End If
     End Sub
 
-    Private Sub dtp1_ValueChanged(sender As Object, e As EventArgs) Handles dtp1.ValueChanged
+    Private Sub dtpFilterDatum_ValueChanged(sender As Object, e As EventArgs) Handles dtpFilterDatum.ValueChanged
         If chkFilter.Checked Then
             LoadData()
         End If
@@ -493,14 +490,14 @@ Partial Public Class PersMain
         If chkFilter.Checked Then
             cmbAuswahl.Enabled = True
             cmbGTLT.Enabled = True
-            dtp1.Enabled = True
+            dtpFilterDatum.Enabled = True
         Else
             ' Switching the filter off reloads the grid before its controls are disabled.
             ' Switching it on reloads nothing until a value changes.
             LoadData()
             cmbAuswahl.Enabled = False
             cmbGTLT.Enabled = False
-            dtp1.Enabled = False
+            dtpFilterDatum.Enabled = False
         End If
     End Sub
 

@@ -15,10 +15,10 @@ Partial Public Class PersMain
 
 
 #Region "Datagrid"
-    Public Shared Sub AddTextboxColumnToDG(dg As DataGridView, Spaltenname As String, Headertext As String, Datenfeldname As String, maxlenght As Integer, Spaltenbreite As Integer, Optional auffuellen As DataGridViewAutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None, Optional onlyread As Boolean = False, Optional Visible As Boolean = True, Optional FormatStyle As String = "", Optional Ausrichtung As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleLeft)
+    Public Shared Sub AddTextboxColumnToDG(dg As DataGridView, Spaltenname As String, Headertext As String, Datenfeldname As String, maxLength As Integer, Spaltenbreite As Integer, Optional auffuellen As DataGridViewAutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None, Optional onlyread As Boolean = False, Optional Visible As Boolean = True, Optional FormatStyle As String = "", Optional Ausrichtung As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleLeft)
 
         Dim dau As New DataGridViewTextBoxColumn
-        dau.MaxInputLength = maxlenght
+        dau.MaxInputLength = maxLength
         dau.Width = Spaltenbreite
         dau.Name = Spaltenname
         dau.HeaderText = Headertext
@@ -391,7 +391,7 @@ Partial Public Class PersMain
             Me.cmbTitelart.DisplayMember = "titelbez"
             Me.cmbTitelart.ValueMember = "spalte"
             Me.cmbTitelart.DataSource = dt
-            Me.m_dt_dgTitel = dt
+            Me.m_dtTitelart = dt
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(PersMain), "Fehler beim Befüllen der Combo(Titelart) " & ex.Message, ex)
         End Try
@@ -414,11 +414,9 @@ Partial Public Class PersMain
         Try
             Dim DT As DataTable = BLL.FMLiegenschaftsLayer.GetAlleLiegenschaften(m_datasource, "wirtschaftskoerper")
 
-            Dim rechtestufe As Integer = Me.m_SecPolicy.GroupLevel
-
             ' A GroupLevel of 100 or below sees all properties. Above that, only properties whose
             ' inherited policy allows reading stay in the list.
-            If rechtestufe > DOC_WID_ITEMZeugnis Then
+            If Me.m_SecPolicy.GroupLevel > 100 Then
                 Dim listLines2Delete As New ArrayList
                 For Each row As DataRow In DT.Rows
                     Dim liegid As String = row.Item("LIEGID").ToString
@@ -450,15 +448,15 @@ Partial Public Class PersMain
 
     Private Sub LoadStrukturTitel()
         Try
-            ' Read-only columns reuse DOC_WID_ITEM (10) as their maximum input length. Only the
+            ' Read-only columns take 10 as their maximum input length. Only the
             ' new title column accepts up to 250 characters.
-            BLL.FMCommon.AddTextboxColumnToDG(Me.dgTitelNeu, "colOldValue", "Originaleingabe", "oldvalue", DOC_WID_ITEM, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            BLL.FMCommon.AddTextboxColumnToDG(Me.dgTitelNeu, "colOldValue", "Originaleingabe", "oldvalue", 10, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 
             BLL.FMCommon.AddTextboxColumnToDG(Me.dgTitelNeu, "colNewValue", "Titel neu", "newvalue", 250, 180, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 
-            BLL.FMCommon.AddTextboxColumnToDG(Me.dgTitelNeu, "colWirtschaftskoerper", "Wirtschaftskörper", "wirtschaftskoerper", DOC_WID_ITEM, 220, DataGridViewAutoSizeColumnsMode.Fill, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            BLL.FMCommon.AddTextboxColumnToDG(Me.dgTitelNeu, "colWirtschaftskoerper", "Wirtschaftskörper", "wirtschaftskoerper", 10, 220, DataGridViewAutoSizeColumnsMode.Fill, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 
-            BLL.FMCommon.AddTextboxColumnToDG(Me.dgTitelNeu, "colTitelArt", "Titelart", "unterscheidung", DOC_WID_ITEM, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            BLL.FMCommon.AddTextboxColumnToDG(Me.dgTitelNeu, "colTitelArt", "Titelart", "unterscheidung", 10, 180, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 
             Dim dtGeschl = New DataTable
             dtGeschl.Columns.Add("Geschl")
@@ -487,10 +485,8 @@ Partial Public Class PersMain
             Me.m_dtTitel = DBLayer.GetAlleTitelToLiegID(m_datasource)
 
             'Bis Direktion/Leitung, in der geschäftsleitung dürfen alle sehen
-            Dim rechtestufe As Integer = Me.m_SecPolicy.GroupLevel
 
-
-            If rechtestufe > DOC_WID_ITEMZeugnis Then
+            If Me.m_SecPolicy.GroupLevel > 100 Then
                 Dim listLines2Delete As New ArrayList
                 For Each row As DataRow In Me.m_dtTitel.Rows
                     ' Trailing hyphens are trimmed from the ID before the policy lookup. The

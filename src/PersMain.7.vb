@@ -27,7 +27,7 @@ Partial Public Class PersMain
 
     End Sub
 
-    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveTitel.Click
+    Private Sub cmdSaveTitel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveTitel.Click
         Try
             ' Only edited rows are written here. New and deleted titles are written directly by
             ' cmdAddTitel and the delete column.
@@ -83,11 +83,9 @@ Partial Public Class PersMain
         Try
             If dgTitelNeu.Columns(e.ColumnIndex).Name = "colTitelArt" Then
 
-                Dim mDefaultView As DataView = m_dt_dgTitel.DefaultView
-
                 ' The stored titel type code in colTitelArt is displayed as titelbez only. The
                 ' cell value stays unchanged, and an unmatched code is shown as it is.
-                Dim dr() As DataRow = m_dt_dgTitel.Select("Spalte='" & e.Value & "'")
+                Dim dr() As DataRow = m_dtTitelart.Select("Spalte='" & e.Value & "'")
                 If dr.Length > 0 Then
                     e.Value = dr(0).Item("titelbez").ToString
                 End If
@@ -132,8 +130,8 @@ Partial Public Class PersMain
                             If dr("ausstellungsdat").ToString <> String.Empty Then
                                 ' The history entry links to the highest autoid, which relies on
                                 ' the row just inserted holding it.
-                                Dim idusweis As Integer = FMCommon.GetMaxAutoIDFromTable(m_datasource, "t_fms_pers_ausweis", "autoid")
-                                DBLayerAusweis.InsertHistoryEintrag(m_datasource, dr("ausstellungsdat").ToString, idusweis, "Ausgabe", m_SecProvider.CurrentUser.ID)
+                                Dim idAusweis As Integer = FMCommon.GetMaxAutoIDFromTable(m_datasource, "t_fms_pers_ausweis", "autoid")
+                                DBLayerAusweis.InsertHistoryEintrag(m_datasource, dr("ausstellungsdat").ToString, idAusweis, "Ausgabe", m_SecProvider.CurrentUser.ID)
                             End If
 
                         Else
@@ -145,8 +143,8 @@ Partial Public Class PersMain
                             upMan.PerformInsert()
                             ' insert histoy 
                             If dr("ausstellungsdat").ToString <> String.Empty Then
-                                Dim idusweis As Integer = FMCommon.GetMaxAutoIDFromTable(m_datasource, "t_fms_pers_ausweis", "autoid")
-                                DBLayerAusweis.InsertHistoryEintrag(m_datasource, dr("ausstellungsdat").ToString, idusweis, "Ausgabe", m_SecProvider.CurrentUser.ID)
+                                Dim idAusweis As Integer = FMCommon.GetMaxAutoIDFromTable(m_datasource, "t_fms_pers_ausweis", "autoid")
+                                DBLayerAusweis.InsertHistoryEintrag(m_datasource, dr("ausstellungsdat").ToString, idAusweis, "Ausgabe", m_SecProvider.CurrentUser.ID)
 
                             End If
 
@@ -262,10 +260,9 @@ Partial Public Class PersMain
                             tEmail = arr(I, 9).ToString
                         End If
                         Dim tHandy As String = ""
-                        ' DOC_WID_ITEM (10) is the column index for the mobile number and is also
-                        ' passed to InsertPerson. Changing the constant affects both.
-                        If arr(I, DOC_WID_ITEM) IsNot Nothing Then
-                            tHandy = arr(I, DOC_WID_ITEM).ToString
+                        ' Column 10 holds the mobile number.
+                        If arr(I, 10) IsNot Nothing Then
+                            tHandy = arr(I, 10).ToString
                         End If
 
                         Dim tKUTECode As String = ""
@@ -327,7 +324,7 @@ Partial Public Class PersMain
 
                             Dim upMan As InsertUpateManager
                             '  führt auch update von person durch
-                            FMPerson.InsertPerson(m_datasource, tpnr, tVorname, tname, tdvernr, False, DOC_WID_ITEM)
+                            FMPerson.InsertPerson(m_datasource, tpnr, tVorname, tname, tdvernr, False, 10)
                             UpdatePerson(tEintritt, bemerkung, tpnr, tdvernr)
 
 
@@ -361,17 +358,15 @@ Partial Public Class PersMain
 
                         End If
 
-                        Dim tKostenstelle As String = kost
                         ' A cost-allocation row is written for every person of the workbook, as the
                         ' table was emptied at the start.
                         Dim upManKosten As New InsertUpateManager(m_datasource, "T_FM_BELEGKOSTEN_PERS")
                         upManKosten.AddDataParameter("vers_id", 999) ' wird in verteilung_pers aktualisiert
                         upManKosten.AddDataParameter("pnr", tpnr)
                         upManKosten.AddDataParameter("dvernr", tdvernr)
-                        upManKosten.AddDataParameter("kosten_id", tKostenstelle)
-                        ' DOC_WID_ITEMZeugnis is 100, so the person's whole cost goes to the
-                        ' single cost center taken from the header.
-                        upManKosten.AddDataParameter("prozent", DOC_WID_ITEMZeugnis)
+                        upManKosten.AddDataParameter("kosten_id", kost)
+                        ' The person's whole cost goes to the single cost center taken from the header.
+                        upManKosten.AddDataParameter("prozent", 100)
 
                         upManKosten.AddDataParameter("cruid", m_SecProvider.CurrentUser.ID)
                         upManKosten.AddDataParameter("crdat", Now)

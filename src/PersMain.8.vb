@@ -33,8 +33,8 @@ Partial Public Class PersMain
                     Dim vntData As Array
                     vntData = oSheet.UsedRange.Value2()
                     Dim myArray As Array = oSheet.Range("A1:Z500").Value2
-                    Dim freieAnreden As String = ""
-                    Dim rspectyp As String = ""
+                    Dim bemerkung As String = ""
+                    Dim kost As String = ""
                     Dim sql As String = "delete from T_FM_BELEGKOSTEN_PERS"
                     m_datasource.ExcecuteNonQuery("begin transaction")
                     transaktion = True
@@ -45,18 +45,18 @@ Partial Public Class PersMain
                             Exit For
                         End If
                         If myArray(i, 2) Is Nothing AndAlso Not (myArray(i, 1).ToString = String.Empty) Then
-                            freieAnreden = ""
-                            rspectyp = ""
-                            Dim splitchek As String() = myArray(i, 1).ToString.Split(" ")
+                            bemerkung = ""
+                            kost = ""
+                            Dim tSplitArr As String() = myArray(i, 1).ToString.Split(" ")
 
-                            For j = 2 To splitchek.Length - 1
-                                freieAnreden += splitchek(j) + " "
+                            For j = 2 To tSplitArr.Length - 1
+                                bemerkung += tSplitArr(j) + " "
                             Next
                             Dim naechste As Object = If(i < myArray.GetUpperBound(0), myArray(i + 1, 1), Nothing)
                             If Convert.ToString(naechste) = "105" Then
-                                rspectyp = "101" + splitchek(1)
+                                kost = "101" + tSplitArr(1)
                             Else
-                                rspectyp = naechste & splitchek(1)
+                                kost = naechste & tSplitArr(1)
                             End If
 
                         Else
@@ -67,8 +67,8 @@ Partial Public Class PersMain
                             insertMgr.AddDataParameter("vers_id", 999)
                             insertMgr.AddDataParameter("pnr", pnr)
                             insertMgr.AddDataParameter("dvernr", vnr)
-                            insertMgr.AddDataParameter("kosten_id", rspectyp)
-                            insertMgr.AddDataParameter("prozent", DOC_WID_ITEMZeugnis)
+                            insertMgr.AddDataParameter("kosten_id", kost)
+                            insertMgr.AddDataParameter("prozent", 100)
                             insertMgr.AddDataParameter("cruid", m_SecProvider.CurrentUser.ID)
                             insertMgr.AddDataParameter("crdat", Now)
                             insertMgr.AddDataParameter("chuid", m_SecProvider.CurrentUser.ID)
@@ -118,11 +118,11 @@ Partial Public Class PersMain
             For i = 2 To UBound(vntData) - LBound(vntData) + 1
                 Dim fname As String = vntData(i, 1)
                 Dim vname As String = vntData(i, 2)
-                Dim abtelung As String = vntData(i, 3)
+                Dim abteilung As String = vntData(i, 3)
                 Dim oberkategorie As String = vntData(i, 4)
-                Dim lastNname As String = vntData(i, 5)
+                Dim lastName As String = vntData(i, 5)
                 Dim firstname As String = vntData(i, 6)
-                Dim fullname As String = Replace(lastNname + " " + firstname, "'", "''")
+                Dim fullname As String = Replace(lastName + " " + firstname, "'", "''")
                 Dim gebaeude As String = vntData(i, 7)
                 Dim raumnummer As String = vntData(i, 8)
                 Dim ort As String = vntData(i, 9)
@@ -137,7 +137,7 @@ Partial Public Class PersMain
                 End If
                 If dt.Rows.Count = 0 Then
                     Dim pnr = BLL.FMPerson.GetNextPNR(m_datasource, "0")
-                    BLL.FMPerson.InsertPerson(m_datasource, pnr, vname, fname, 1, False, DOC_WID_ITEM)
+                    BLL.FMPerson.InsertPerson(m_datasource, pnr, vname, fname, 1, False, 10)
                     sql = "update t_fms_person set dstnrk='SOLVALIX',orgbez='SOLVALIX',dstnrzk='SOLVALIX',orgbezz='SOLVALIX' where pnr='" + pnr + "'"
                     m_datasource.ExcecuteNonQuery(sql)
                     Dim sqlin = ""
@@ -149,7 +149,7 @@ Partial Public Class PersMain
                         ElseIf oberkategorie = "Extern" Then
                             sqlin = "insert into T_telvz_vwMitarbeiterErw (klappe,email,id,abteilungsid)  values ('" + fullname + "','" + internetadresse + "','" + pnr + "',0)"
                         ElseIf oberkategorie = "Lync" Then
-                            m_datasource.ExcecuteNonQuery("insert into T_telvz_vwMitarbeiterErw (klappe,email,hauptnrbez,id,abteilungsid) values (@klappe,@email,'Lync',@id,0)", m_datasource.GetNewParameter("@klappe", lastNname + " " + firstname), m_datasource.GetNewParameter("@email", vntData(i, 12)), m_datasource.GetNewParameter("@id", pnr))
+                            m_datasource.ExcecuteNonQuery("insert into T_telvz_vwMitarbeiterErw (klappe,email,hauptnrbez,id,abteilungsid) values (@klappe,@email,'Lync',@id,0)", m_datasource.GetNewParameter("@klappe", lastName + " " + firstname), m_datasource.GetNewParameter("@email", vntData(i, 12)), m_datasource.GetNewParameter("@id", pnr))
                         End If
                     End If
                     If sqlin <> String.Empty Then m_datasource.ExcecuteNonQuery(sqlin)
@@ -183,7 +183,7 @@ Partial Public Class PersMain
                             ElseIf oberkategorie = "Extern" Then
                                 sqlin = "insert into T_telvz_vwMitarbeiterErw (klappe,email,id,abteilungsid)  values ('" + fullname + "','" + internetadresse + "','" + pnrPers + "',0)"
                             ElseIf oberkategorie = "Lync" Then
-                                m_datasource.ExcecuteNonQuery("insert into T_telvz_vwMitarbeiterErw (klappe,email,hauptnrbez,id,abteilungsid) values (@klappe,@email,'Lync',@id,0)", m_datasource.GetNewParameter("@klappe", lastNname + " " + firstname), m_datasource.GetNewParameter("@email", vntData(i, 12)), m_datasource.GetNewParameter("@id", pnrPers))
+                                m_datasource.ExcecuteNonQuery("insert into T_telvz_vwMitarbeiterErw (klappe,email,hauptnrbez,id,abteilungsid) values (@klappe,@email,'Lync',@id,0)", m_datasource.GetNewParameter("@klappe", lastName + " " + firstname), m_datasource.GetNewParameter("@email", vntData(i, 12)), m_datasource.GetNewParameter("@id", pnrPers))
                             End If
                         End If
                         If sqlin <> String.Empty Then m_datasource.ExcecuteNonQuery(sqlin)
@@ -201,7 +201,7 @@ Partial Public Class PersMain
         End Try
     End Sub
 
-    Private Sub cmnuZALROTIXPersonaldatenimport_onClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmnuZALROTIXPersonaldatenimport.Click
+    Private Sub cmnuZALROTIXPersonaldatenimport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmnuZALROTIXPersonaldatenimport.Click
         Dim personTab As Object = New GenericDataGridView(m_datasource, "T_GKKDW_EXTPERS", False, "PNR")
         personTab.Show()
     End Sub
@@ -236,7 +236,7 @@ Partial Public Class PersMain
             End If
 
             If hti.RowIndex >= 0 AndAlso hti.ColumnIndex >= 0 Then
-                If CType(dgPers.Rows(hti.RowIndex).DataBoundItem, DataRowView)("perstype") = 11000 Then
+                If CType(dgPers.Rows(hti.RowIndex).DataBoundItem, DataRowView)("perstype") = enumPersTypes.virtuell Then
                     cmnuVirtuellePersonEdit.Visible = True
                 Else
                     cmnuVirtuellePersonEdit.Visible = False
@@ -326,7 +326,7 @@ Partial Public Class PersMain
         If virtPersonEditForm.ShowDialog() = DialogResult.OK Then LoadData()
     End Sub
 
-    Private Sub cmnuIdenVirtuelle_Click(sender As Object, e As EventArgs) Handles cmnuIdentVirtuelleUpdate.Click
+    Private Sub cmnuIdentVirtuelleUpdate_Click(sender As Object, e As EventArgs) Handles cmnuIdentVirtuelleUpdate.Click
         Dim tabVirtuelle As DataTable
 
         Try
@@ -384,8 +384,8 @@ Partial Public Class PersMain
         Try
 
             For Each col As DataGridViewColumn In dgPers.Columns
-                BLL.FMWPFLayer.SaveListenansicht(m_datasource, ProvidedName, "Uebersicht", PlugInManager.Instance.SecurityProvider.CurrentUser.ID, col.Name.ToString, "Width", col.Width)
-                BLL.FMWPFLayer.SaveListenansicht(m_datasource, ProvidedName, "Uebersicht", PlugInManager.Instance.SecurityProvider.CurrentUser.ID, col.Name.ToString, "Index", col.DisplayIndex)
+                BLL.FMWPFLayer.SaveListenansicht(m_datasource, ProvidedName, "Uebersicht", PlugInManager.Instance.SecurityProvider.CurrentUser.ID, col.Name, "Width", col.Width)
+                BLL.FMWPFLayer.SaveListenansicht(m_datasource, ProvidedName, "Uebersicht", PlugInManager.Instance.SecurityProvider.CurrentUser.ID, col.Name, "Index", col.DisplayIndex)
             Next
             MsgBox("Speichern der Ansichtseinstellungen erfolgreich", MsgBoxStyle.Information)
         Catch ex As Exception

@@ -79,7 +79,7 @@ Partial Class PersMain
         Me.chkFilter = New System.Windows.Forms.CheckBox()
         Me.cmbAuswahl = New System.Windows.Forms.ComboBox()
         Me.cmbGTLT = New System.Windows.Forms.ComboBox()
-        Me.dtp1 = New System.Windows.Forms.DateTimePicker()
+        Me.dtpFilterDatum = New System.Windows.Forms.DateTimePicker()
         Me.chkAusgetretene = New System.Windows.Forms.CheckBox()
         Me.chkBelegDaten = New System.Windows.Forms.CheckBox()
         Me.chkShowAdditionalColumns = New System.Windows.Forms.CheckBox()
@@ -153,7 +153,7 @@ Partial Class PersMain
         '
         Me.toolTipMain.AutoPopDelay = 5000
         Me.toolTipMain.InitialDelay = 300
-        Me.toolTipMain.ReshowDelay = DOC_WID_ITEMZeugnis
+        Me.toolTipMain.ReshowDelay = 100
         '
         'DataGridViewImageColumn1
         '
@@ -536,7 +536,7 @@ Partial Class PersMain
         Me.tbNeuerTitel.Location = New System.Drawing.Point(88, 53)
         Me.tbNeuerTitel.MaxLength = 250
         Me.tbNeuerTitel.Name = "tbNeuerTitel"
-        Me.tbNeuerTitel.Size = New System.Drawing.Size(228, DOC_WID_ITEM_Erinnerung)
+        Me.tbNeuerTitel.Size = New System.Drawing.Size(228, 20)
         Me.tbNeuerTitel.TabIndex = 3
         '
         'dgTitelNeu
@@ -849,7 +849,7 @@ Partial Class PersMain
         Me.FlowLayoutPanel2.Controls.Add(Me.chkFilter)
         Me.FlowLayoutPanel2.Controls.Add(Me.cmbAuswahl)
         Me.FlowLayoutPanel2.Controls.Add(Me.cmbGTLT)
-        Me.FlowLayoutPanel2.Controls.Add(Me.dtp1)
+        Me.FlowLayoutPanel2.Controls.Add(Me.dtpFilterDatum)
         Me.FlowLayoutPanel2.Controls.Add(Me.chkAusgetretene)
         Me.FlowLayoutPanel2.Controls.Add(Me.chkBelegDaten)
         Me.FlowLayoutPanel2.Controls.Add(Me.chkShowAdditionalColumns)
@@ -903,14 +903,14 @@ Partial Class PersMain
         Me.cmbGTLT.Size = New System.Drawing.Size(38, 21)
         Me.cmbGTLT.TabIndex = 31
         '
-        'dtp1
+        'dtpFilterDatum
         '
-        Me.dtp1.Enabled = False
-        Me.dtp1.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.dtp1.Location = New System.Drawing.Point(274, 3)
-        Me.dtp1.Name = "dtp1"
-        Me.dtp1.Size = New System.Drawing.Size(95, DOC_WID_ITEM_Erinnerung)
-        Me.dtp1.TabIndex = 23
+        Me.dtpFilterDatum.Enabled = False
+        Me.dtpFilterDatum.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpFilterDatum.Location = New System.Drawing.Point(274, 3)
+        Me.dtpFilterDatum.Name = "dtpFilterDatum"
+        Me.dtpFilterDatum.Size = New System.Drawing.Size(95, 20)
+        Me.dtpFilterDatum.TabIndex = 23
         '
         'chkAusgetretene
         '
@@ -1054,7 +1054,7 @@ Partial Class PersMain
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(441, DOC_WID_ITEM_Erinnerung)
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(441, 20)
         Me.TableLayoutPanel1.TabIndex = 28
         '
         'pAusgetreten
@@ -1167,7 +1167,7 @@ Partial Class PersMain
         Me.Label38.AutoSize = True
         Me.Label38.Font = New System.Drawing.Font("Arial", 14.25!, CType((System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label38.ForeColor = System.Drawing.Color.Firebrick
-        Me.Label38.Location = New System.Drawing.Point(DOC_WID_ITEM, 5)
+        Me.Label38.Location = New System.Drawing.Point(10, 5)
         Me.Label38.Name = "Label38"
         Me.Label38.Size = New System.Drawing.Size(557, 46)
         Me.Label38.TabIndex = 1

@@ -54,7 +54,7 @@ Partial Public Class PersMain
     Public Const ProvidedNameBelegung As String = "Belegungsmanagement"
     Public Const ProvidedNameZALROTIX As String = "PersonaldatenverwaltungGKNOE"
     Public Const ProvidedNamePNRExtEdit As String = "PersonaldatenverwaltungPNRExtEdit"
-    Private m_dt_dgTitel As DataTable
+    Private m_dtTitelart As DataTable
     ''' <summary>
     ''' Nothing here is a separate state from 0, so checks must test HasValue rather than
     ''' compare to 0.

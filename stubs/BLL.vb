@@ -6,7 +6,6 @@ Imports TORTERIO.XMLStructure
 Namespace Global.TORTERIO.BLL
 
     Public Enum enumPersTypes
-        mitarbeiter = 10
         virtuell = 11000
         externeVirtuell = 11500
     End Enum
@@ -28,9 +27,9 @@ Namespace Global.TORTERIO.BLL
             Return ds.GetNewParameter(name, value)
         End Function
 
-        Public Shared Sub AddTextboxColumnToDG(dg As DataGridView, Spaltenname As String, Headertext As String, Datenfeldname As String, maxlenght As Integer, Spaltenbreite As Integer, Optional auffuellen As DataGridViewAutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None, Optional onlyread As Boolean = False, Optional Visible As Boolean = True, Optional FormatStyle As String = "", Optional Ausrichtung As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleLeft, Optional Parser As Parsers.IParser = Nothing)
+        Public Shared Sub AddTextboxColumnToDG(dg As DataGridView, Spaltenname As String, Headertext As String, Datenfeldname As String, maxLength As Integer, Spaltenbreite As Integer, Optional auffuellen As DataGridViewAutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None, Optional onlyread As Boolean = False, Optional Visible As Boolean = True, Optional FormatStyle As String = "", Optional Ausrichtung As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleLeft, Optional Parser As Parsers.IParser = Nothing)
             Dim col As New DataGridViewTextBoxColumn With {.Name = Spaltenname, .HeaderText = Headertext, .DataPropertyName = Datenfeldname, .Width = Spaltenbreite, .ReadOnly = onlyread, .Visible = Visible, .Tag = Parser}
-            If maxlenght > 0 Then col.MaxInputLength = maxlenght
+            If maxLength > 0 Then col.MaxInputLength = maxLength
             If auffuellen = DataGridViewAutoSizeColumnsMode.Fill Then col.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             If FormatStyle <> "" Then col.DefaultCellStyle.Format = FormatStyle
             col.DefaultCellStyle.Alignment = Ausrichtung

@@ -61,7 +61,7 @@ Public Class MainListTests
         Main.chkAusgetretene.Checked = False
         Main.chkFilter.Checked = True
         Main.cmbGTLT.SelectedIndex = Main.cmbGTLT.FindStringExact(">")
-        Main.dtp1.Value = New Date(2030, 6, 1)
+        Main.dtpFilterDatum.Value = New Date(2030, 6, 1)
         Main.cmbAuswahl.SelectedIndex = Main.cmbAuswahl.FindStringExact(auswahl)
         Assert.Equal("0000002", Pnrs())
         Main.chkFilter.Checked = False
