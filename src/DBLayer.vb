@@ -195,7 +195,7 @@ Public Class DBLayer
   ''' True means the external number is free, i.e. no other pnr uses it. On an exception the
   ''' error is shown and the function returns False, the default of Boolean.
   ''' </summary>
-  Public Shared Function CheckExtPNRExist(ds As TORTERIODataSource, extpnr As String, pnr As String) As Boolean
+  Public Shared Function CheckExtPNRFree(ds As TORTERIODataSource, extpnr As String, pnr As String) As Boolean
     Try
       ' An empty number is free; other persons without one do not use it.
       If extpnr = String.Empty Then Return True
@@ -216,8 +216,7 @@ Public Class DBLayer
   Public Shared Function GetPnrVorhanden(ds As TORTERIODataSource, PNR As String) As Boolean
     Try
       Dim strSQL As String = "select * from t_fms_person where pnr='" & SqlText(PNR) & "'"
-      Dim dt As DataTable = ds.RunQuery(strSQL)
-      If dt.Rows.Count = 0 Then
+      If ds.RunQuery(strSQL).Rows.Count = 0 Then
         Return False
       Else
         Return True
@@ -581,7 +580,7 @@ Public Class DBLayer
     Try
       Dim strSQL As String = "select docid from T_DOC_EXT" & vbNewLine
       ' Only documents with category 1450 and wid 20 linked to the given rkv_id are listed.
-      strSQL += "where categoryid = " & 1450 & " and wid=" & 20 & vbNewLine
+      strSQL += "where categoryid = " & PersMain.DOC_CAT & " and wid=" & PersMain.DOC_WID_ITEM_Erinnerung & vbNewLine
       strSQL += "and rkv_id = '" & SqlText(RKV_ID) & "'"
 
 

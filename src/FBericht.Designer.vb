@@ -28,7 +28,7 @@ Partial Class FBericht
         Dim DataGridViewCellStyle12 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FBericht))
         Me.dgExtern = New TORTERIO.TORTERIO_DataGridView()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.cmdClose = New System.Windows.Forms.Button()
         Me.DataGridFilterBox1 = New TORTERIO.DataGridFilterBox()
         Me.lbanzahl = New System.Windows.Forms.Label()
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
@@ -84,15 +84,15 @@ Partial Class FBericht
         Me.dgExtern.Size = New System.Drawing.Size(934, 556)
         Me.dgExtern.TabIndex = 24
         '
-        'Button1
+        'cmdClose
         '
-        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button1.Location = New System.Drawing.Point(241, 3)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(75, 23)
-        Me.Button1.TabIndex = 25
-        Me.Button1.Text = "Schließen"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.cmdClose.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdClose.Location = New System.Drawing.Point(241, 3)
+        Me.cmdClose.Name = "cmdClose"
+        Me.cmdClose.Size = New System.Drawing.Size(75, 23)
+        Me.cmdClose.TabIndex = 25
+        Me.cmdClose.Text = "Schließen"
+        Me.cmdClose.UseVisualStyleBackColor = True
         '
         'DataGridFilterBox1
         '
@@ -153,7 +153,7 @@ Partial Class FBericht
         'FlowLayoutPanel2
         '
         Me.FlowLayoutPanel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.FlowLayoutPanel2.Controls.Add(Me.Button1)
+        Me.FlowLayoutPanel2.Controls.Add(Me.cmdClose)
         Me.FlowLayoutPanel2.Controls.Add(Me.cmdPrint)
         Me.FlowLayoutPanel2.FlowDirection = System.Windows.Forms.FlowDirection.RightToLeft
         Me.FlowLayoutPanel2.Location = New System.Drawing.Point(624, 598)
@@ -194,7 +194,7 @@ Partial Class FBericht
     End Sub
 
     Friend WithEvents dgExtern As TORTERIO.TORTERIO_DataGridView
-    Friend WithEvents Button1 As Button
+    Friend WithEvents cmdClose As Button
     Friend WithEvents DataGridFilterBox1 As TORTERIO.DataGridFilterBox
     Friend WithEvents lbanzahl As Label
     Friend WithEvents FlowLayoutPanel1 As FlowLayoutPanel

@@ -45,8 +45,8 @@ Public Class FBericht
 
             ' Rows(0) throws when no person matches the number; the Catch below reports it and the
             ' grid stays unbound.
-            Dim persid As String = FMPerson.GetPersonByPNR(m_ds, m_pnr).Rows(0)("ident").ToString().TrimEnd(Chr(32))
-            lbPers.Text = persid
+            Dim persIdent As String = FMPerson.GetPersonByPNR(m_ds, m_pnr).Rows(0)("ident").ToString().TrimEnd(Chr(32))
+            lbPers.Text = persIdent
 
             ' Single quotes are doubled so a quote inside the number stays within the SQL string
             ' literal.
@@ -63,7 +63,7 @@ Public Class FBericht
             For Each dr As DataRow In tbl.Rows
                 ' Every assignment row gets the trimmed identifier, so the grid and the printed
                 ' report show the same value.
-                dr("ident") = persid
+                dr("ident") = persIdent
             Next
             dgExtern.DataSource = tbl
 
@@ -72,16 +72,15 @@ Public Class FBericht
         End Try
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
         Me.Close()
     End Sub
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
         Try
             Dim list As String() = {"000000-000-000"}
-            Dim path As String = PlugInManager.ReportsPath
 
-            Dim reports As New FReports(path, "PERS", list, m_ds.Connection, "", "", ReportWindowStyle.Normal, EnumReportAusgabe.Report2Ausgabe) With {.Filter = FReports.FilterScope.FilterOE}
+            Dim reports As New FReports(PlugInManager.ReportsPath, "PERS", list, m_ds.Connection, "", "", ReportWindowStyle.Normal, EnumReportAusgabe.Report2Ausgabe) With {.Filter = FReports.FilterScope.FilterOE}
             ' The handler must be attached before RunReport, or the report does not receive the
             ' grid's table.
             AddHandler reports.UpdateReportDataSetEvent, AddressOf UpdateReportDataset

@@ -41,7 +41,6 @@ Public Class FEditAusweis
             If m_mode = EnumAusweis.Neu Then
                 'Bei einer Neuanlage sind beim Laden der Form alle Werte auf Null gesetzt
                 dtpAusgabedatum.Checked = False
-                dtpAusgabedatum.Checked = False
             ElseIf m_mode = EnumAusweis.Bearbeiten Then
                 Dim dt As DataTable = DBLayerAusweis.GetAllePersausweiseByAutoid(m_ds, m_AusweisAutoid)
                 If dt.Rows.Count > 0 Then
@@ -97,7 +96,7 @@ Public Class FEditAusweis
             ' Attached only after the fields are filled. This handler clears name, personnel
             ' number and office, so attaching it earlier would wipe the loaded record when the
             ' combo is bound or set above.
-            AddHandler cmbAusgabe.SelectedValueChanged, AddressOf cmbAusgabe_SelectedIndexChanged
+            AddHandler cmbAusgabe.SelectedValueChanged, AddressOf cmbAusgabe_SelectedValueChanged
             ' Filling the fields above raises the TextChanged and ValueChanged handlers, which
             ' enable saving. Resetting here makes the dialog open with no pending changes.
             cmdSave.Enabled = False
@@ -174,7 +173,7 @@ Public Class FEditAusweis
     ''' stays paired with freely typed data. The cleared fields raise TextChanged, which enables
     ''' saving.
     ''' </summary>
-    Private Sub cmbAusgabe_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub cmbAusgabe_SelectedValueChanged(sender As Object, e As System.EventArgs)
         Try
             tbName.Tag = ""
             tbName.Text = ""
@@ -208,8 +207,8 @@ Public Class FEditAusweis
             ' The birth date goes as text and the expected return date as a value. Each is paired
             ' with its picker's Checked flag, so the stored value can tell an unset date from a
             ' real one.
-            If DBLayerAusweis.InsertUpdateAusweis(m_ds, tbAusweisnr.Text.ToString, tbAnmerkung.Text.ToString, m_mode, m_PnrZuw, _
-                                               m_AusweisAutoid, tbDienststelle.Text.ToString, tbName.Text.ToString, Pnr, CStr(dtpGebdatum.Value), dtpGebdatum.Checked, dtpVorrRueckgabedt.Checked, dtpVorrRueckgabedt.Value) Then
+            If DBLayerAusweis.InsertUpdateAusweis(m_ds, tbAusweisnr.Text, tbAnmerkung.Text, m_mode, m_PnrZuw, _
+                                               m_AusweisAutoid, tbDienststelle.Text, tbName.Text, Pnr, CStr(dtpGebdatum.Value), dtpGebdatum.Checked, dtpVorrRueckgabedt.Checked, dtpVorrRueckgabedt.Value) Then
                 MsgBox("Speichern erfolgreich.", MsgBoxStyle.Information)
                 ' Cleared after a successful save so that the button again reflects unsaved edits
                 ' only.
@@ -239,8 +238,7 @@ Public Class FEditAusweis
                         ' The printed card is selected through @AusweisAutoid below; this fixed
                         ' number only fills the constructor's personnel number list.
                         Dim Pnr() As String = {"000000-000-000"}
-                        Dim path As String = PlugInManager.ReportsPath
-                        Dim Report As New BLL.DRARALIO.FReports(path, "PERS", Pnr, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.modal, EnumReportAusgabe.aufNormalPapier)
+                        Dim Report As New BLL.DRARALIO.FReports(PlugInManager.ReportsPath, "PERS", Pnr, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.modal, EnumReportAusgabe.aufNormalPapier)
                         Report.Filter = BLL.DRARALIO.FReports.FilterScope.Personalnummer
                         Report.SQLParameters.Add("@AusweisAutoid", CStr(m_AusweisAutoid))
                         ' The issue and return slips share one report layout. Only these three
@@ -279,8 +277,7 @@ Public Class FEditAusweis
                     If DBLayerAusweis.SetAusgabeDatum(m_ds, dtpAusgabedatum.Value, m_AusweisAutoid, If(dtpVorrRueckgabedt.Checked, dtpVorrRueckgabedt.Value, Nothing), "", m_SecProvider.CurrentUser.ID) Then
                         If chkBestaetigung.Checked Then
                             Dim Pnr() As String = {"000000-000-000"}
-                            Dim path As String = PlugInManager.ReportsPath
-                            Dim Report As New BLL.DRARALIO.FReports(path, "PERS", Pnr, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.modal, EnumReportAusgabe.aufNormalPapier)
+                            Dim Report As New BLL.DRARALIO.FReports(PlugInManager.ReportsPath, "PERS", Pnr, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.modal, EnumReportAusgabe.aufNormalPapier)
                             Report.Filter = BLL.DRARALIO.FReports.FilterScope.Personalnummer
                             Report.SQLParameters.Add("@AusweisAutoid", CStr(m_AusweisAutoid))
                             Report.ReportParameters.Add(New Microsoft.Reporting.WinForms.ReportParameter("AusgabeRueckgabe", "Ausgabeschein"))

@@ -22,7 +22,7 @@ Public Class FMitarbeitertypenEdit
         dgMitarbeitertypen.AutoGenerateColumns = False
     End Sub
 
-    Private Sub FSortierung_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FMitarbeitertypenEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
 
@@ -37,12 +37,12 @@ Public Class FMitarbeitertypenEdit
 
     Private Sub LoadStruktur()
         Try
-            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(DirectCast(dgMitarbeitertypen, DataGridView), "colBezeichnung", "Mitarbeitertyp", "bezeichnung", 60, 150, DataGridViewAutoSizeColumnsMode.Fill, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgMitarbeitertypen, "colBezeichnung", "Mitarbeitertyp", "bezeichnung", 60, 150, DataGridViewAutoSizeColumnsMode.Fill, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             ' The delete handler reads the key from this column by the name colTypID, so the name
             ' must stay the same.
-            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(DirectCast(dgMitarbeitertypen, DataGridView), "colTypID", "Typ", "ID", 10, 50, DataGridViewAutoSizeColumnsMode.None, True, False, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgMitarbeitertypen, "colTypID", "Typ", "ID", 10, 50, DataGridViewAutoSizeColumnsMode.None, True, False, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 
-            TORTERIO.BLL.FMCommon.AddDeleteColumnToDG(DirectCast(dgMitarbeitertypen, DataGridView))
+            TORTERIO.BLL.FMCommon.AddDeleteColumnToDG(dgMitarbeitertypen)
 
 
         Catch ex As Exception
@@ -134,15 +134,15 @@ Public Class FMitarbeitertypenEdit
         Speichern()
     End Sub
 
-    Private Sub cmdAbschliessen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
 
     End Sub
 
     Private Sub cmdAdd_Click(sender As Object, e As EventArgs) Handles cmdAdd.Click
         Try
             ' Only an empty box is rejected. Any other text is passed on as typed.
-            If tbMitarbeitertypEdit.Text.ToString <> String.Empty Then
-                If DBLayer.InsertMitarbeitertyp(m_ds, tbMitarbeitertypEdit.Text.ToString) Then
+            If tbMitarbeitertypEdit.Text <> String.Empty Then
+                If DBLayer.InsertMitarbeitertyp(m_ds, tbMitarbeitertypEdit.Text) Then
                     MsgBox("Mitarbeitertypen anlegen erfolgreich", MsgBoxStyle.Information)
                     LoadDaten()
                 End If

@@ -31,13 +31,13 @@ Partial Class FPersAdd
         Me.Label3 = New System.Windows.Forms.Label()
         Me.tbNachname = New System.Windows.Forms.TextBox()
         Me.tbPNR = New System.Windows.Forms.TextBox()
-        Me.tbDevnr = New System.Windows.Forms.NumericUpDown()
+        Me.tbDvernr = New System.Windows.Forms.NumericUpDown()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
         Me.chkExtern = New System.Windows.Forms.CheckBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.cbMitarbeitertypen = New System.Windows.Forms.ComboBox()
-        CType(Me.tbDevnr, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.tbDvernr, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.FlowLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -116,15 +116,15 @@ Partial Class FPersAdd
         Me.tbPNR.Size = New System.Drawing.Size(103, 20)
         Me.tbPNR.TabIndex = 1
         '
-        'tbDevnr
+        'tbDvernr
         '
-        Me.tbDevnr.Location = New System.Drawing.Point(256, 12)
-        Me.tbDevnr.Maximum = New Decimal(New Integer() {9, 0, 0, 0})
-        Me.tbDevnr.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
-        Me.tbDevnr.Name = "tbDevnr"
-        Me.tbDevnr.Size = New System.Drawing.Size(50, 20)
-        Me.tbDevnr.TabIndex = 2
-        Me.tbDevnr.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.tbDvernr.Location = New System.Drawing.Point(256, 12)
+        Me.tbDvernr.Maximum = New Decimal(New Integer() {9, 0, 0, 0})
+        Me.tbDvernr.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.tbDvernr.Name = "tbDvernr"
+        Me.tbDvernr.Size = New System.Drawing.Size(50, 20)
+        Me.tbDvernr.TabIndex = 2
+        Me.tbDvernr.Value = New Decimal(New Integer() {1, 0, 0, 0})
         '
         'Label4
         '
@@ -187,7 +187,7 @@ Partial Class FPersAdd
         Me.Controls.Add(Me.chkExtern)
         Me.Controls.Add(Me.FlowLayoutPanel1)
         Me.Controls.Add(Me.Label4)
-        Me.Controls.Add(Me.tbDevnr)
+        Me.Controls.Add(Me.tbDvernr)
         Me.Controls.Add(Me.tbPNR)
         Me.Controls.Add(Me.tbNachname)
         Me.Controls.Add(Me.Label3)
@@ -198,7 +198,7 @@ Partial Class FPersAdd
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "FPersAdd"
         Me.Text = "Person hinzufügen"
-        CType(Me.tbDevnr, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.tbDvernr, System.ComponentModel.ISupportInitialize).EndInit()
         Me.FlowLayoutPanel1.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -212,7 +212,7 @@ Partial Class FPersAdd
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents tbNachname As System.Windows.Forms.TextBox
     Friend WithEvents tbPNR As System.Windows.Forms.TextBox
-    Friend WithEvents tbDevnr As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tbDvernr As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents chkExtern As System.Windows.Forms.CheckBox

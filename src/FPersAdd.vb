@@ -39,7 +39,7 @@ Public Class FPersAdd
 
     Private Sub cmdAdd_Click(sender As Object, e As EventArgs) Handles cmdAdd.Click
         Try
-            Dim personVorhanden As Boolean = False
+            Dim personAnlegen As Boolean = False
 
             Dim selectedPerstypVal As Object = PersMain.SelectedPerstypenValue
             ' A filter value of -1 skips the type comparison. Any other mismatch needs OK to
@@ -56,17 +56,17 @@ Public Class FPersAdd
                 ' Seven characters, matching the MaxLength of tbPNR.
                 If tbPNR.Text.Length = 7 Then
 
-                    ' personVorhanden ends True when the PNR is new or the user confirms the
+                    ' personAnlegen ends True when the PNR is new or the user confirms the
                     ' duplicate. Otherwise nothing is inserted and no message follows.
                     If FMSPersonExists(m_ds, tbPNR.Text) = True Then
                         If MsgBox("PNR bereits vorhanden. Wollen Sie die Person trotzdem anlegen?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                            personVorhanden = True
+                            personAnlegen = True
                         End If
                     Else
-                        personVorhanden = True
+                        personAnlegen = True
                     End If
 
-                    If personVorhanden Then
+                    If personAnlegen Then
                         ' Single quotes are doubled so the PNR stays inside the SQL string
                         ' literal.
                         Dim sqlstr As String = "select isnull(max(dvernr),0) as maxdvernr from t_fms_person where pnr='" & tbPNR.Text.Replace("'", "''") & "'"
@@ -78,8 +78,8 @@ Public Class FPersAdd
                         ' Accepts only the next free DVERNR for this PNR. If the highest stored
                         ' DVERNR is 2, only 3 passes. A new PNR yields 0 from isnull, so only 1
                         ' passes.
-                        If dtpers.Rows(0).Item("maxdvernr") < tbDevnr.Value AndAlso (tbDevnr.Value - 1) = dtpers.Rows(0).Item("maxdvernr") Then
-                            If FMPerson.InsertPerson(m_ds, tbPNR.Text, tbVorname.Text, tbNachname.Text, tbDevnr.Value.ToString, chkExtern.Checked, cbMitarbeitertypen.SelectedValue) Then
+                        If dtpers.Rows(0).Item("maxdvernr") < tbDvernr.Value AndAlso (tbDvernr.Value - 1) = dtpers.Rows(0).Item("maxdvernr") Then
+                            If FMPerson.InsertPerson(m_ds, tbPNR.Text, tbVorname.Text, tbNachname.Text, tbDvernr.Value.ToString, chkExtern.Checked, cbMitarbeitertypen.SelectedValue) Then
                                 MsgBox("Person erfolgreich angelegt", MsgBoxStyle.Information)
                                 ' OK tells the caller that a person was added.
                                 Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -89,7 +89,7 @@ Public Class FPersAdd
                             End If
                         Else
                             MsgBox("DVERNR darf nicht kleiner als die vorhandene DVERNR sein und " & vbCrLf & _
-                                    "alle DVERNR bis zur aktuellen(" & tbDevnr.Value & ") müssen vorhanden sein.", MsgBoxStyle.Information)
+                                    "alle DVERNR bis zur aktuellen(" & tbDvernr.Value & ") müssen vorhanden sein.", MsgBoxStyle.Information)
                         End If
                     End If
 

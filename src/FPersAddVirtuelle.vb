@@ -78,7 +78,7 @@ Public Class FPersAddVirtuelle
                     ' Only a PNR of exactly seven characters is accepted; whether they are digits
                     ' is not checked.
                     If lbPNR.Text.Length = 7 Then
-                        If FMPerson.InsertPerson(m_ds, lbPNR.Text, "", tbBezeichnung.Text, CStr(1), False, 11000) Then
+                        If FMPerson.InsertPerson(m_ds, lbPNR.Text, "", tbBezeichnung.Text, "1", False, enumPersTypes.virtuell) Then
                             MsgBox("Person erfolgreich angelegt", MsgBoxStyle.Information)
                             DialogResult = Windows.Forms.DialogResult.OK
                             ' The dialog closes with OK before the selector opens, so the new
@@ -90,11 +90,9 @@ Public Class FPersAddVirtuelle
                                 If Personselector.ShowSelector(Nothing) = Windows.Forms.DialogResult.OK Then
                                     If Personselector.PNRs <> String.Empty Then
 
-                                        Dim pnrs() As String
                                         ' The selection is split on semicolons; empty pieces from
                                         ' doubled or trailing separators are skipped below.
-                                        pnrs = Personselector.PNRs.ToString.Split(";") ' PNRs separieren und adden
-                                        For Each SplittedPNR As String In pnrs
+                                        For Each SplittedPNR As String In Personselector.PNRs.ToString.Split(";") ' PNRs separieren und adden
                                             If SplittedPNR <> String.Empty Then
                                                 ' Each selected person is linked to the new virtual
                                                 ' PNR under the current user's ID.

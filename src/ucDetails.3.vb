@@ -388,15 +388,14 @@ Partial Public Class ucDetails
     ''' combos filled after this call stay unbound.
     ''' </summary>
     Private Sub LoadPerstyp()
-        Dim strsql As String = "select * from T_FMS_PERSON_TYP order by bezeichnung"
-        Dim dt As Data.DataTable = m_ds.RunQuery(strsql)
-        Dim bWissenschfLeer As Boolean = False
+        Dim dt As Data.DataTable = m_ds.RunQuery("select * from T_FMS_PERSON_TYP order by bezeichnung")
+        Dim bInterneVorhanden As Boolean = False
         For Each drw As DataRow In dt.Rows
             ' A row with id 10 must exist; if it is missing, a row "Interne" is added at the end,
             ' out of sort order and only in memory, then preselected.
-            If drw.Item("id") = 10 Then bWissenschfLeer = True
+            If drw.Item("id") = 10 Then bInterneVorhanden = True
         Next
-        If Not (bWissenschfLeer = True) Then
+        If Not (bInterneVorhanden = True) Then
             Dim r As DataRow = dt.NewRow
             r.Item("ID") = "10"
             r.Item("bezeichnung") = "Interne"
@@ -406,7 +405,7 @@ Partial Public Class ucDetails
         cmbPerstyp.ValueMember = "ID"
         cmbPerstyp.DisplayMember = "BEZEICHNUNG"
         cmbPerstyp.DataSource = dt
-        If Not bWissenschfLeer Then
+        If Not bInterneVorhanden Then
             cmbPerstyp.SelectedValue = 10
         End If
 

@@ -72,7 +72,7 @@ Partial Public Class ucDetails
 
               ' The gender combo is left out here because it shows "ND" for null, empty or "0"
               ' further down.
-              If IsDBNull(dr(c.ColumnName)) AndAlso CType(ctrl, Control) IsNot cmbGeschlecht Then
+              If IsDBNull(dr(c.ColumnName)) AndAlso ctrl IsNot cmbGeschlecht Then
                 ctrl.Text = ""
                 If TypeOf ctrl Is DateTimePicker Then CType(ctrl, DateTimePicker).Checked = False
               ElseIf m_ListOfDtCol.Contains(c.ColumnName.ToLower) Then
@@ -164,7 +164,7 @@ Partial Public Class ucDetails
             tabMain.SelectedIndex = 0
             tabMain.Enabled = False
             cmbPerstyp.Visible = True
-          ElseIf dr("perstype") = 11000 Or dr("perstype") = 11500 Then
+          ElseIf dr("perstype") = enumPersTypes.virtuell Or dr("perstype") = enumPersTypes.externeVirtuell Then
             ' Types 11000 and 11500 see only the virtual tab. The other pages are kept in
             ' HiddenPage until a different type is selected.
             For Each _Page As TabPage In tabMain.TabPages.Cast(Of TabPage).ToList
@@ -204,7 +204,7 @@ Partial Public Class ucDetails
         End If
         'end if
 
-        LoadExtendendDaten()
+        LoadExtendedDaten()
         LoadAusweisdaten()
         LoadDatenVirZuwPers()
 
@@ -316,7 +316,7 @@ Partial Public Class ucDetails
       If Not m_ModeNew Then
         ' The external number is checked for duplicates only when the text box was edited.
         If tbExtPNR.Modified Then
-          pnrOk = CheckExtPNRExist(m_ds, tbExtPNR.Text, m_Row("pnr"))
+          pnrOk = CheckExtPNRFree(m_ds, tbExtPNR.Text, m_Row("pnr"))
         End If
         If Not pnrOk Then
           MsgBox("Die eingetragene Externe Personalnummer wird bereits verwendet!" & vbCrLf & vbCrLf & "Es konnte nicht gespeichert werden!", MsgBoxStyle.Exclamation)
@@ -329,7 +329,7 @@ Partial Public Class ucDetails
           End If
           Dim allesGespeichert As Boolean = personGespeichert
 
-          If SpeichernZusaetzlicheDaten(m_ds, m_Row("pnr"), m_Row("dvernr"), tbBemerkung.Text.ToString, tbVorgesetzter.Text.ToString, tbBeschaeftigungsart.Text.ToString, tbMentor.Text.ToString, rohrpostaddr.Text.ToString, cbKeineBelegungNotwendig.Checked) Then
+          If SpeichernZusaetzlicheDaten(m_ds, m_Row("pnr"), m_Row("dvernr"), tbBemerkung.Text, tbVorgesetzter.Text, tbBeschaeftigungsart.Text, tbMentor.Text, rohrpostaddr.Text, cbKeineBelegungNotwendig.Checked) Then
             cmdSaveZusatz.Enabled = False
           Else
             allesGespeichert = False
@@ -341,7 +341,7 @@ Partial Public Class ucDetails
             modus = EnumAusweis.Neu
             m_Row("ausweisautoid") = 0
           End If
-          If InsertUpdateAusweis(m_ds, cmbAusweisnr.Text.ToString.TrimEnd(), tbAnmerkung.Text, modus, True, m_Row("ausweisautoid"), "", "", m_Row("Pnr"), "", False, dtpVorRueckgabedatum.Checked, dtpVorRueckgabedatum.Value) Then
+          If InsertUpdateAusweis(m_ds, cmbAusweisnr.Text.TrimEnd(), tbAnmerkung.Text, modus, True, m_Row("ausweisautoid"), "", "", m_Row("Pnr"), "", False, dtpVorRueckgabedatum.Checked, dtpVorRueckgabedatum.Value) Then
             cmdSaveAusweis.Enabled = False
             ' AcceptChanges marks the row as unchanged so that switching rows does not ask about
             ' the save again, once the person itself is saved.
@@ -438,8 +438,8 @@ Partial Public Class ucDetails
             LoadAusweisdaten()
 
             If chkBestaetigung.Checked Then
-              Dim jahre() As String = {"000000-000-000"}
-              Dim myreports As New TORTERIO.BLL.DRARALIO.FReports(PlugInManager.ReportsPath, "PERSDIREKT", jahre, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ReportSchema, BLL.DRARALIO.EnumReportAusgabe.Logo)
+              Dim objekte() As String = {"000000-000-000"}
+              Dim myreports As New TORTERIO.BLL.DRARALIO.FReports(PlugInManager.ReportsPath, "PERSDIREKT", objekte, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ReportSchema, BLL.DRARALIO.EnumReportAusgabe.Logo)
               myreports.Filter = BLL.DRARALIO.FReports.FilterScope.NoFilter
               ' The report reads the card id from m_Row, so it must run after the id has been set
               ' above.
@@ -475,8 +475,8 @@ Partial Public Class ucDetails
           ' The receipt is printed before the card id is cleared, because the report takes its
           ' @AusweisAutoid from m_Row.
           If chkBestaetigung.Checked Then
-            Dim jahre() As String = {"000000-000-000"}
-            Dim myreports As New TORTERIO.BLL.DRARALIO.FReports(PlugInManager.ReportsPath, "PERS", jahre, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ReportSchema, BLL.DRARALIO.EnumReportAusgabe.Logo)
+            Dim objekte() As String = {"000000-000-000"}
+            Dim myreports As New TORTERIO.BLL.DRARALIO.FReports(PlugInManager.ReportsPath, "PERS", objekte, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ReportSchema, BLL.DRARALIO.EnumReportAusgabe.Logo)
             myreports.Filter = BLL.DRARALIO.FReports.FilterScope.NoFilter
             myreports.SQLParameters.Add("@AusweisAutoid", m_Row("Ausweisautoid"))
             myreports.ReportParameters.Add(New Microsoft.Reporting.WinForms.ReportParameter("AusgabeRueckgabe", "Rückgabeschein"))

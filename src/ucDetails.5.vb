@@ -14,7 +14,7 @@ Partial Public Class ucDetails
 
 
 	''' <summary>
-	''' Ladeninstanzgen der Ausweise
+	''' Laden der Ausweisdaten
 	''' </summary>
 	Private Sub LoadAusweisdaten()
 		' A badge counts as issued only when a person row is loaded and its ausweisautoid is not
@@ -82,8 +82,7 @@ Partial Public Class ucDetails
 		' ParseExact accepts only this exact layout, e.g. "05.03.2021" gives 5 March 2021. Text
 		' with a time part or another separator throws FormatException, which reaches the caller's
 		' catch.
-		Dim ret As DateTime = DateTime.ParseExact(dateStr, dateformat, Provider)
-		Return ret
+		Return DateTime.ParseExact(dateStr, dateformat, Provider)
 
 	End Function
 
@@ -102,10 +101,7 @@ Partial Public Class ucDetails
 			' clear the remark instead of querying.
 			If cmbAusweisnr.SelectedValue IsNot Nothing AndAlso _
 				cmbAusweisnr.SelectedValue <> -1 Then
-				Dim rowOfAusweisnr As DataTable
-				rowOfAusweisnr = DBLayerAusweis.GetAllePersausweiseByAutoid(m_ds, cmbAusweisnr.SelectedValue)
-
-				tbAnmerkung.Text = rowOfAusweisnr.Rows(0)("anmerkung").ToString
+				tbAnmerkung.Text = DBLayerAusweis.GetAllePersausweiseByAutoid(m_ds, cmbAusweisnr.SelectedValue).Rows(0)("anmerkung").ToString
 
 			Else
 				tbAnmerkung.Text = ""
@@ -169,7 +165,7 @@ Partial Public Class ucDetails
 				MsgBox("Speichern erfolgreich", MsgBoxStyle.Information)
 
 				' Reloading shows the stored image instead of the file that was just picked.
-				LoadExtendendDaten()
+				LoadExtendedDaten()
 			End If
 		Catch ex As Exception
 			LogHandler.ShowError(GetType(ucDetails), " " & ex.Message, ex)
@@ -181,13 +177,10 @@ Partial Public Class ucDetails
 	''' </summary>
 	Private Sub cmdDeleteImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeleteImage.Click
 		Try
-			Dim tmpresult As MsgBoxResult
-			tmpresult = MsgBox("Wollen Sie das Bild wirklich entfernen?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
-			If tmpresult = MsgBoxResult.Yes Then
+			If MsgBox("Wollen Sie das Bild wirklich entfernen?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 				' Only the image column is cleared; the rest of the extended row is kept.
-				Dim deleteQuery As String = "update T_FMS_PERSON_EXTENDED set image = null where  pnr='" & Replace(m_Row("pnr").ToString, "'", "''") & "' and dvernr=" & CLng(m_Row("dvernr"))
-				m_ds.ExcecuteNonQuery(deleteQuery)
-				LoadExtendendDaten()
+				m_ds.ExcecuteNonQuery("update T_FMS_PERSON_EXTENDED set image = null where  pnr='" & Replace(m_Row("pnr").ToString, "'", "''") & "' and dvernr=" & CLng(m_Row("dvernr")))
+				LoadExtendedDaten()
 			End If
 
 		Catch ex As Exception
@@ -198,7 +191,7 @@ Partial Public Class ucDetails
 	''' <summary>
 	''' Laden der Daten aus T_FMS_PERSON_EXTENDED
 	''' </summary>
-	Private Sub LoadExtendendDaten()
+	Private Sub LoadExtendedDaten()
 		Try
 			If Not m_Row Is Nothing Then
 				' The LEFT JOIN still returns the person when no extended row exists, with the
@@ -297,7 +290,7 @@ Partial Public Class ucDetails
 	''' <summary>
 	''' Speichern Button aktivieren
 	''' </summary>
-	Private Sub Control_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nud_Beschaeftigungsdauer.ValueChanged, _
+	Private Sub Zusatzdaten_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nud_Beschaeftigungsdauer.ValueChanged, _
 																									cbKeineBelegungNotwendig.CheckedChanged, _
 																									tbBemerkung.TextChanged, _
 																									tbBeschaeftigungsart.TextChanged, _
@@ -395,13 +388,13 @@ Partial Public Class ucDetails
 	Private Sub cmdAddErinnerung_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAddErinnerung.Click
 		Try
 			' Both description and type are required before anything is inserted.
-			If tbErinnerungBeschreibung.Text.ToString <> String.Empty AndAlso cbArtErinnerung.Text <> String.Empty Then
+			If tbErinnerungBeschreibung.Text <> String.Empty AndAlso cbArtErinnerung.Text <> String.Empty Then
 				Dim inserted As Boolean = DBLayer.InsertErinnerung(m_ds,
 																		m_Row("pnr"),
 																		dtpErinnerung.Value,
-																		cbArtErinnerung.Text.ToString,
-																		tbErinnerungAnmerkung.Text.ToString,
-																		tbErinnerungBeschreibung.Text.ToString,
+																		cbArtErinnerung.Text,
+																		tbErinnerungAnmerkung.Text,
+																		tbErinnerungBeschreibung.Text,
 																		m_SecProvider.CurrentUser.ID)
 				If inserted Then
 					LoadDatenErinnerung()
@@ -441,13 +434,13 @@ Partial Public Class ucDetails
 				ElseIf dgErinnerungen.Columns.Item(e.ColumnIndex).Name = "colDokumente" Then
 					' Documents are stored under the configured base path (default c:\Dokumente),
 					' then pnr, then Erinnerung.
-					Dim Path As String = TORTERIO.PropertyService.Get(Of String)("RKVView.Personaldatenverwaltung.MitarbeiterDokPfad", "c:\Dokumente")
-					Path = IO.Path.Combine(Path, m_Row("pnr"))
-					Path = IO.Path.Combine(Path, "Erinnerung")
+					Dim dokPfad As String = TORTERIO.PropertyService.Get(Of String)("RKVView.Personaldatenverwaltung.MitarbeiterDokPfad", "c:\Dokumente")
+					dokPfad = IO.Path.Combine(dokPfad, m_Row("pnr"))
+					dokPfad = IO.Path.Combine(dokPfad, "Erinnerung")
 					Dim tmpSecPol As Secure.Interface.ISecurityPolicy = m_SecProvider.GetInheritedSecPolicy("Personaldatenverwaltung")
 					' Write access for documents comes from the inherited Personaldatenverwaltung
 					' policy, not from m_SecPol.
-					Dim frm As New FDoc(m_ds, m_PluginManager, 1450, 20, m_Row("pnr") & "-" & drv("autoid"), tmpSecPol.AllowWrite, Path)
+					Dim frm As New FDoc(m_ds, m_PluginManager, PersMain.DOC_CAT, PersMain.DOC_WID_ITEM_Erinnerung, m_Row("pnr") & "-" & drv("autoid"), tmpSecPol.AllowWrite, dokPfad)
 					frm.DocServerPath = DocServer.SettingDocServerPath
 					frm.DocServerVerifyPath = DocServer.SettingDocServerVerifyPath
 					frm.DocServerTimeOut = DocServer.SettingDocServerTimeOut
@@ -455,8 +448,7 @@ Partial Public Class ucDetails
 					frm.ShowDialog()
 					frm.Dispose()
 				ElseIf dgErinnerungen.Columns.Item(e.ColumnIndex).Name = "colZPNR" Then
-					Dim tmpPNRs As String = drv("zusaetzlichePNR").ToString
-					Dim selector As New PersonSelector(tmpPNRs, 10, m_ds, PersonSelector.FormContent.StammdatenAndOtherPNRS, PersonSelector.FormInitialState.Collapsed, PersonSelector.ExternalActions.Default, Nothing)
+					Dim selector As New PersonSelector(drv("zusaetzlichePNR").ToString, 10, m_ds, PersonSelector.FormContent.StammdatenAndOtherPNRS, PersonSelector.FormInitialState.Collapsed, PersonSelector.ExternalActions.Default, Nothing)
 					If selector.ShowSelector(Nothing) = Windows.Forms.DialogResult.OK Then
 						Dim row = dgErinnerungen.Rows(e.RowIndex)
 						' Setting these cells changes only the bound row. It is persisted only
@@ -505,8 +497,7 @@ Partial Public Class ucDetails
 		Try
 			Dim Params(0) As String
 			Params(0) = "000000-000-000"
-			Dim basePath As String = PlugInManager.ReportsPath
-			Dim report As New FReports(basePath, "PERSDirekt", Params, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Bildschirm)
+			Dim report As New FReports(PlugInManager.ReportsPath, "PERSDirekt", Params, m_ds.Connection, "", m_SecProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Bildschirm)
 			report.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.Qualifikation
 			' The report is limited to the current person through @pnr.
 			report.SQLParameters.Add("@pnr", CStr(m_Row("pnr")))

@@ -11,9 +11,8 @@ Partial Public Class ucDetails
     Private Sub cmdPrintAusweis_Click(sender As Object, e As EventArgs) Handles cmdPrintAusweis.Click
         Try
             Dim pnr() As String = {"000000-000-000"}
-            Dim REPORTPath As String = TORTERIO.PlugInLib.PlugInManager.ReportsPath
 
-            Dim Report = New TORTERIO.BLL.DRARALIO.FReports(REPORTPath, "PERSDIREKT", pnr,
+            Dim Report = New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "PERSDIREKT", pnr,
                                                     m_ds.Connection, "",
                                                     m_SecProvider.CurrentUser.Name,
                                                     TORTERIO.BLL.DRARALIO.ReportWindowStyle.SingleReportWnd, TORTERIO.BLL.DRARALIO.EnumReportAusgabe.AusgabeEreignis)
@@ -23,7 +22,7 @@ Partial Public Class ucDetails
             ' before printing.
             Report.ReportParameters.Add(New Microsoft.Reporting.WinForms.ReportParameter("Person", "Sehr geehrte(r) " & m_Row.Item("ident").ToString))
             ' TrimEnd drops trailing blanks so the number prints without padding.
-            Report.ReportParameters.Add(New Microsoft.Reporting.WinForms.ReportParameter("Dienstausweisnr", cmbAusweisnr.Text.ToString.TrimEnd))
+            Report.ReportParameters.Add(New Microsoft.Reporting.WinForms.ReportParameter("Dienstausweisnr", cmbAusweisnr.Text.TrimEnd))
             Report.SelectedReport = "Begleitbrief"
             ' The user cannot switch away from the cover letter.
             Report.SelectReportEnabled = False
@@ -78,8 +77,7 @@ Partial Public Class ucDetails
             If m_Row IsNot Nothing Then
                 ' The checkbox flag is passed on, and toggling it reloads through
                 ' chkShowAlleVirtuelle_CheckedChanged.
-                Dim _dt As DataTable = FMPersonVirtuelle.GetZuweisungVirtuellePerson(m_ds, CStr(m_Row.Item("pnr")), chkShowAlleVirtuelle.Checked)
-                dgPersVirtuelleZuweisung.DataSource = _dt
+                dgPersVirtuelleZuweisung.DataSource = FMPersonVirtuelle.GetZuweisungVirtuellePerson(m_ds, CStr(m_Row.Item("pnr")), chkShowAlleVirtuelle.Checked)
 
             End If
         Catch ex As Exception
@@ -96,8 +94,7 @@ Partial Public Class ucDetails
                 Dim _row As DataRowView = CType(dgPersVirtuelleZuweisung.Rows(e.RowIndex).DataBoundItem, DataRowView)
                 Select Case dgPersVirtuelleZuweisung.Columns(e.ColumnIndex).Name
                     Case "colDelete"
-                        Dim res As MsgBoxResult = MsgBox("Wollen Sie die Zuweisung wirklich löschen?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
-                        If res = MsgBoxResult.Yes Then
+                        If MsgBox("Wollen Sie die Zuweisung wirklich löschen?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                             If FMPersonVirtuelle.DelZuweisungVirtuellePerson(m_ds, _row) = True Then
                                 ' This runs only after the delete reports success, so the
                                 ' procedure sees the assignment already gone. The grid is reloaded
@@ -125,8 +122,7 @@ Partial Public Class ucDetails
             ' to String.Empty in VB, so it also counts as no person chosen.
             If tbPersAuswahl.Tag <> String.Empty Then
                 Dim _result As Boolean = False
-                Dim res As MsgBoxResult = MsgBox("Wollen Sie die Zuweisung der Person wirklich ändern?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
-                If res = MsgBoxResult.Yes Then
+                If MsgBox("Wollen Sie die Zuweisung der Person wirklich ändern?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                     ' Checked rows are updated one at a time. An exception partway through leaves
                     ' the earlier rows already changed and skips the reload.
                     For Each _r As DataGridViewRow In dgPersVirtuelleZuweisung.Rows
@@ -159,11 +155,11 @@ Partial Public Class ucDetails
 
     Private Sub cmdPersZuVirtueller_Click(sender As Object, e As EventArgs) Handles cmdPersZuVirtueller.Click
         Try
-            Dim cls As New TORTERIO.BLL.dtSpalten
-            cls.AddNeueSpalte("colPNR", "PNR", "PNR", 80, DataGridViewAutoSizeColumnMode.None)
-            cls.AddNeueSpalte("colIdent", "Name", "Ident", 280, DataGridViewAutoSizeColumnMode.Fill)
-            Dim _dt As DataTable = FMPerson.GetPersonen(m_ds, True, "", 11000, True, TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser.MandantId, "T_FMS_PERSON", "T_FMS_PERSON_TYP")
-            Dim auswahl As New FAuswahl(m_ds, "Auswahl Virtuelle Personene", My.Resources.PlugInIcon, "Personenauswahl", _dt, cls, "PNR")
+            Dim spalten As New TORTERIO.BLL.dtSpalten
+            spalten.AddNeueSpalte("colPNR", "PNR", "PNR", 80, DataGridViewAutoSizeColumnMode.None)
+            spalten.AddNeueSpalte("colIdent", "Name", "Ident", 280, DataGridViewAutoSizeColumnMode.Fill)
+            Dim _dt As DataTable = FMPerson.GetPersonen(m_ds, True, "", enumPersTypes.virtuell, True, TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser.MandantId, "T_FMS_PERSON", "T_FMS_PERSON_TYP")
+            Dim auswahl As New FAuswahl(m_ds, "Auswahl Virtuelle Personene", My.Resources.PlugInIcon, "Personenauswahl", _dt, spalten, "PNR")
             auswahl.StartPosition = FormStartPosition.CenterParent
             auswahl.RueckgabeNumericOrString = TORTERIO.BLL.EnumRueckgabeNumericOrString.mitKonkatenationundAnfuehrungszeichenString
             auswahl.ShowDialog()
@@ -218,10 +214,10 @@ Partial Public Class ucDetails
     Private Sub nud_Beschaeftigungsdauer_ValueChanged(sender As Object, e As EventArgs) Handles nud_Beschaeftigungsdauer.ValueChanged
         ' Full time is taken as 40 hours, so 62.5 gives 25 and 33 gives 13.2. Decimal Math.Round
         ' rounds midpoints to even, and the text follows the current culture's decimal separator.
-        lbl_StundenWert.Text = Math.Round(CDec(nud_Beschaeftigungsdauer.Value) * CDec(40) / 100, 2).ToString
+        lbl_StundenWert.Text = Math.Round(nud_Beschaeftigungsdauer.Value * 40 / 100, 2).ToString
     End Sub
 
-    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
+    Private Sub picRohrpost_Click(sender As Object, e As EventArgs) Handles picRohrpost.Click
         Dim frm As New FRohrpost(m_ds)
         frm.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
         frm.StartPosition = FormStartPosition.CenterParent

@@ -25,7 +25,7 @@ Partial Class ucDetails
         Me.cmdCancel = New System.Windows.Forms.Button()
         Me.cmdReport = New System.Windows.Forms.Button()
         Me.GroupBox4 = New System.Windows.Forms.GroupBox()
-        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.picRohrpost = New System.Windows.Forms.PictureBox()
         Me.rohrpostaddr = New System.Windows.Forms.TextBox()
         Me.Label24 = New System.Windows.Forms.Label()
         Me.tbExtPNR = New System.Windows.Forms.TextBox()
@@ -207,7 +207,7 @@ Partial Class ucDetails
         Me.tpOverview.SuspendLayout()
         Me.FlowLayoutPanel2.SuspendLayout()
         Me.GroupBox4.SuspendLayout()
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.picRohrpost, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TableLayoutPanel1.SuspendLayout()
         CType(Me.picReload, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cmdMitarbeitertypEdit, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -335,7 +335,7 @@ Partial Class ucDetails
         '
         Me.GroupBox4.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.GroupBox4.Controls.Add(Me.PictureBox1)
+        Me.GroupBox4.Controls.Add(Me.picRohrpost)
         Me.GroupBox4.Controls.Add(Me.rohrpostaddr)
         Me.GroupBox4.Controls.Add(Me.Label24)
         Me.GroupBox4.Controls.Add(Me.tbExtPNR)
@@ -374,15 +374,15 @@ Partial Class ucDetails
         Me.GroupBox4.TabStop = False
         Me.GroupBox4.Text = "Allgmeine Daten"
         '
-        'PictureBox1
+        'picRohrpost
         '
-        Me.PictureBox1.ErrorImage = My.Resources.Resources.Printer
-        Me.PictureBox1.Image = My.Resources.Resources.Printer
-        Me.PictureBox1.Location = New System.Drawing.Point(864, 69)
-        Me.PictureBox1.Name = "PictureBox1"
-        Me.PictureBox1.Size = New System.Drawing.Size(23, 19)
-        Me.PictureBox1.TabIndex = 65
-        Me.PictureBox1.TabStop = False
+        Me.picRohrpost.ErrorImage = My.Resources.Resources.Printer
+        Me.picRohrpost.Image = My.Resources.Resources.Printer
+        Me.picRohrpost.Location = New System.Drawing.Point(864, 69)
+        Me.picRohrpost.Name = "picRohrpost"
+        Me.picRohrpost.Size = New System.Drawing.Size(23, 19)
+        Me.picRohrpost.TabIndex = 65
+        Me.picRohrpost.TabStop = False
         '
         'rohrpostaddr
         '
@@ -2459,7 +2459,7 @@ Partial Class ucDetails
         Me.FlowLayoutPanel2.ResumeLayout(False)
         Me.GroupBox4.ResumeLayout(False)
         Me.GroupBox4.PerformLayout()
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.picRohrpost, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TableLayoutPanel1.ResumeLayout(False)
         Me.TableLayoutPanel1.PerformLayout()
         CType(Me.picReload, System.ComponentModel.ISupportInitialize).EndInit()

@@ -77,7 +77,7 @@ Partial Public Class ucDetails
     Friend WithEvents cmbDSTNRZ As System.Windows.Forms.ComboBox
     Friend WithEvents rohrpostaddr As System.Windows.Forms.TextBox
     Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents picRohrpost As System.Windows.Forms.PictureBox
     Friend WithEvents cmbZugewKurz As System.Windows.Forms.ComboBox
     Friend WithEvents cmbZugewLang As System.Windows.Forms.ComboBox
     Friend WithEvents Label27 As System.Windows.Forms.Label

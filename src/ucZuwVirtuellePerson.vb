@@ -138,7 +138,7 @@ Public Class ucZuwVirtuellePerson
         Try
             ' Only this person type is restricted. Other types keep the panel as the designer left
             ' it.
-            If m_dr("perstype") = 11500 Then
+            If m_dr("perstype") = enumPersTypes.externeVirtuell Then
                 ' TrimEnd(Nothing) trims white space, so a dort of only blanks counts as empty.
                 If IsDBNull(m_dr("dort")) OrElse m_dr("dort").ToString.TrimEnd(Nothing) = String.Empty Then
                     'Wenn kein Dort dann als Vitual rein bearbeiten erlauben
@@ -166,8 +166,8 @@ Public Class ucZuwVirtuellePerson
             ' one.
             sel.ShowVirtuellePersonen = False
             If sel.ShowSelector(Nothing) = DialogResult.OK Then
-                Dim neParsed As Boolean = True
-                Dim neNeu As Boolean = True
+                Dim nichtMehrGewaehlt As Boolean = True
+                Dim istNeu As Boolean = True
                 ' Both lists end with ";", so Split yields empty entries. The String.Empty checks
                 ' skip them.
                 Dim pnrneu As String() = sel.PNRs.ToString.Split(";"c)
@@ -175,15 +175,15 @@ Public Class ucZuwVirtuellePerson
 
                 'löschen falls man in der Auswahl welche weg genommen hat
                 For Each pnr As String In pnrvorhanden
-                    neParsed = True
+                    nichtMehrGewaehlt = True
                     If Not pnr = String.Empty Then
                         For Each pnrn As String In pnrneu
                             If pnrn = pnr Then
-                                neParsed = False
+                                nichtMehrGewaehlt = False
                                 Exit For
                             End If
                         Next
-                        If neParsed = True Then
+                        If nichtMehrGewaehlt = True Then
                             FMPersonVirtuelle.DelZuweisungVirtuelle(m_ds, pnr, m_pnr)
                         End If
                     End If
@@ -191,15 +191,15 @@ Public Class ucZuwVirtuellePerson
 
                 'neu Anlegen
                 For Each pnrneuPruef As String In pnrneu
-                    neNeu = True
+                    istNeu = True
                     If Not pnrneuPruef = String.Empty Then
                         For Each pnrPruef As String In pnrvorhanden
                             If pnrneuPruef = pnrPruef Then
-                                neNeu = False
+                                istNeu = False
                                 Exit For
                             End If
                         Next
-                        If neNeu = True Then
+                        If istNeu = True Then
                             FMPersonVirtuelle.InsertVirtuellePerson(m_ds, m_pnr, pnrneuPruef, PlugInManager.Instance.SecurityProvider.CurrentUser.ID)
                         End If
                     End If
@@ -223,7 +223,7 @@ Public Class ucZuwVirtuellePerson
         End Try
     End Sub
 
-    Private Sub cmdclose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
+    Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
         ParentForm.Close()
     End Sub
 
@@ -239,7 +239,7 @@ Public Class ucZuwVirtuellePerson
                 End If
             Next
             'Fnam setzen
-            FMPersonVirtuelle.UpdateFNameFuerVirtuelle(m_ds, tbPers.Text.ToString, m_pnr)
+            FMPersonVirtuelle.UpdateFNameFuerVirtuelle(m_ds, tbPers.Text, m_pnr)
             'ident anpassen
             m_ds.ExcecuteProcedureQuery("GetSetIdentVirtuellePerson", New System.Data.Common.DbParameter() {
                                        m_ds.GetNewParameter("@PNR", m_pnr),

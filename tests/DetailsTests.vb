@@ -219,7 +219,7 @@ Public Class DetailsTests
                                                  adressen = String.Join(",", f.Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value))
                                                  f.Close()
                                              End Sub)
-        Klick(d.PictureBox1)
+        Klick(d.picRohrpost)
         Assert.Equal("R-1,R-2,R-7", adressen)
         Assert.Equal("", Fehlerprotokoll())
     End Sub

@@ -45,9 +45,9 @@ Public Class PersonTests
                                    Antworte("No")
                                    f.cmdAdd.PerformClick()
                                    f.cmdAdd.PerformClick()
-                                   f.tbDevnr.Value = 3
+                                   f.tbDvernr.Value = 3
                                    f.cmdAdd.PerformClick()
-                                   f.tbDevnr.Value = 2
+                                   f.tbDvernr.Value = 2
                                    f.cmdAdd.PerformClick()
                                End Sub)
         Main.cmsAdd.PerformClick()
