@@ -49,14 +49,14 @@ Partial Class PersMain
   Friend WithEvents cmbGTLT As System.Windows.Forms.ComboBox
   Friend WithEvents cmbPerstypen As System.Windows.Forms.ComboBox
   Friend WithEvents Label6 As System.Windows.Forms.Label
-  Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+  Friend WithEvents tabListen As System.Windows.Forms.TabControl
   Friend WithEvents tabPers As System.Windows.Forms.TabPage
   Friend WithEvents tabAusweis As System.Windows.Forms.TabPage
   Friend WithEvents dgAusweis As TORTERIO.TORTERIO_DataGridView
   Friend WithEvents cmsAusweis As System.Windows.Forms.ContextMenuStrip
   Friend WithEvents cmnAddAusweis As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents cmnEditAusweis As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents DataGridFilterBox1 As TORTERIO.DataGridFilterBox
+  Friend WithEvents filterBoxListen As TORTERIO.DataGridFilterBox
   Friend WithEvents FlowLayoutPanel1 As FlowLayoutPanel
   Friend WithEvents FlowLayoutPanel2 As FlowLayoutPanel
   Friend WithEvents chkAusgetretene As CheckBox

@@ -3,7 +3,7 @@ Imports TORTERIO.XMLStructure, TORTERIO.PlugInLib, TORTERIO.TORTERIO2DEngine, XM
 System.ComponentModel, RKVView.BLL
 Imports TORTERIO.TORTERIOExtensions
 
-Partial Public Class [PersMain]
+Partial Public Class PersMain
     Inherits AbstractPlugInUC
 
     Friend WithEvents Label8 As System.Windows.Forms.Label
@@ -28,7 +28,7 @@ Partial Public Class [PersMain]
     Friend WithEvents cmnSOLDERIOImport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SOLDERIOImport2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SOLVALIXPersdatenabgleichToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents cmdNeuePersAuswahl As System.Windows.Forms.Button
     Friend WithEvents cmnuVirtuellePersonAdd As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cmnuVirtuellePersonEdit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cmnuPersZuVirtuellerPers As System.Windows.Forms.ToolStripMenuItem

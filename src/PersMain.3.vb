@@ -66,7 +66,7 @@ Partial Public Class PersMain
                     cmnuDatenimport.Visible = True
                 End If
             Else
-                TabControl1.TabPages.Remove(TabControl1.TabPages("tabAusweis"))
+                tabListen.TabPages.Remove(tabListen.TabPages("tabAusweis"))
             End If
             If m_SecPolicyVirtuellePerson.GroupLevel <= 100 Then
                 cmnuVirtuellePersonAdd.Enabled = True

@@ -6,14 +6,7 @@ Imports TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider
 Partial Public Class PersMain
     Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
-#Region "Fields"
 
-#End Region
-
-#Region "Public methods"
-
-
-#End Region
 
 #Region "Daten anzeigen"
 
@@ -284,8 +277,8 @@ Partial Public Class PersMain
                         ' selection.
                         cmbPerstypen.SelectedIndex = 0
                         cmbAbteilung.SelectedIndex = 0
-                        DataGridFilterBox1.SetFiltertext = ""
-                        DataGridFilterBox1.Refresh()
+                        filterBoxListen.SetFiltertext = ""
+                        filterBoxListen.Refresh()
                         chkFilter.Checked = False
                         ' A non-empty third part also shows people who have left.
                         If AbAusgetretene <> String.Empty Then chkAusgetretene.Checked = False

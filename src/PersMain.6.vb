@@ -9,9 +9,6 @@ Imports TORTERIO.ADGV
 Partial Public Class PersMain
     Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
-#Region "Field"
-
-#End Region
 
 
 #Region "Datagrid"
@@ -289,28 +286,28 @@ Partial Public Class PersMain
     ''' The filter text is cleared before the filter box is pointed at another grid. This keeps the
     ''' old tab's filter from being applied to the new grid.
     ''' </summary>
-    Private Sub TabControl1_Selecting(sender As Object, e As TabControlCancelEventArgs) Handles TabControl1.Selecting
+    Private Sub tabListen_Selecting(sender As Object, e As TabControlCancelEventArgs) Handles tabListen.Selecting
         If e.TabPage.Name = "tabPers" Then
-            Me.DataGridFilterBox1.SetFiltertext = ""
+            Me.filterBoxListen.SetFiltertext = ""
             LoadData()
             Me.m_Details.Enabled = True
-            Me.DataGridFilterBox1.Datagrid = Me.dgPers
+            Me.filterBoxListen.Datagrid = Me.dgPers
             Me.FlowLayoutPanel1.Enabled = True
             Me.FlowLayoutPanel2.Enabled = True
         ElseIf e.TabPage.Name = "tabAusweis" Then
-            Me.DataGridFilterBox1.SetFiltertext = ""
+            Me.filterBoxListen.SetFiltertext = ""
             LoadDatenAusweis()
             ' The details panel and both button panels work only on the staff grid, so they are
             ' disabled on the other tabs.
             Me.m_Details.Enabled = False
-            Me.DataGridFilterBox1.Datagrid = Me.dgAusweis
+            Me.filterBoxListen.Datagrid = Me.dgAusweis
             Me.FlowLayoutPanel1.Enabled = False
             Me.FlowLayoutPanel2.Enabled = False
         ElseIf e.TabPage.Name = "tabTitel" Then
             ' This tab reloads nothing when selected; its data comes from LoadTabTitel.
-            Me.DataGridFilterBox1.SetFiltertext = ""
+            Me.filterBoxListen.SetFiltertext = ""
             Me.m_Details.Enabled = False
-            Me.DataGridFilterBox1.Datagrid = Me.dgTitelNeu
+            Me.filterBoxListen.Datagrid = Me.dgTitelNeu
             Me.FlowLayoutPanel1.Enabled = False
             Me.FlowLayoutPanel2.Enabled = False
         End If

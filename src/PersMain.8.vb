@@ -278,7 +278,7 @@ Partial Public Class PersMain
 #End Region
 
 #Region "Context Menu"
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub cmdNeuePersAuswahl_Click(sender As Object, e As EventArgs) Handles cmdNeuePersAuswahl.Click
         Dim schluessel As String = ""
         Dim myselector As New TORTERIO.BLL.Persons.PersonSelector(schluessel, 4, m_datasource, "T_FMS_PERSON")
 

@@ -41,7 +41,7 @@ Partial Class PersMain
         Me.tpLiegList = New System.Windows.Forms.TabPage()
         Me.panPers = New System.Windows.Forms.SplitContainer()
         Me.cmdSaveAnsicht = New System.Windows.Forms.Button()
-        Me.TabControl1 = New System.Windows.Forms.TabControl()
+        Me.tabListen = New System.Windows.Forms.TabControl()
         Me.tabAusweis = New System.Windows.Forms.TabPage()
         Me.dgAusweis = New TORTERIO.TORTERIO_DataGridView()
         Me.cmsAusweis = New System.Windows.Forms.ContextMenuStrip(Me.components)
@@ -68,7 +68,7 @@ Partial Class PersMain
         Me.cmbGeschlecht = New System.Windows.Forms.ComboBox()
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
         Me.lblFilter = New System.Windows.Forms.Label()
-        Me.DataGridFilterBox1 = New TORTERIO.DataGridFilterBox()
+        Me.filterBoxListen = New TORTERIO.DataGridFilterBox()
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.cmbPerstypen = New System.Windows.Forms.ComboBox()
@@ -83,7 +83,7 @@ Partial Class PersMain
         Me.chkAusgetretene = New System.Windows.Forms.CheckBox()
         Me.chkBelegDaten = New System.Windows.Forms.CheckBox()
         Me.chkShowAdditionalColumns = New System.Windows.Forms.CheckBox()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.cmdNeuePersAuswahl = New System.Windows.Forms.Button()
         Me.cmdVerwaltung = New System.Windows.Forms.Button()
         Me.cmsVerwaltung = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cmnuDatenimport = New System.Windows.Forms.ToolStripMenuItem()
@@ -130,7 +130,7 @@ Partial Class PersMain
         CType(Me.panPers, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.panPers.Panel1.SuspendLayout()
         Me.panPers.SuspendLayout()
-        Me.TabControl1.SuspendLayout()
+        Me.tabListen.SuspendLayout()
         Me.tabAusweis.SuspendLayout()
         CType(Me.dgAusweis, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.cmsAusweis.SuspendLayout()
@@ -338,7 +338,7 @@ Partial Class PersMain
         '
         Me.panPers.Panel1.AutoScroll = True
         Me.panPers.Panel1.Controls.Add(Me.cmdSaveAnsicht)
-        Me.panPers.Panel1.Controls.Add(Me.TabControl1)
+        Me.panPers.Panel1.Controls.Add(Me.tabListen)
         Me.panPers.Panel1.Controls.Add(Me.TableLayoutPanel2)
         Me.panPers.Panel1.Controls.Add(Me.lnkDetails)
         Me.panPers.Panel1.Controls.Add(Me.TableLayoutPanel1)
@@ -365,19 +365,19 @@ Partial Class PersMain
         Me.cmdSaveAnsicht.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.cmdSaveAnsicht.UseVisualStyleBackColor = True
         '
-        'TabControl1
+        'tabListen
         '
-        Me.TabControl1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+        Me.tabListen.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TabControl1.Controls.Add(Me.tabPers)
-        Me.TabControl1.Controls.Add(Me.tabAusweis)
-        Me.TabControl1.Controls.Add(Me.tabTitel)
-        Me.TabControl1.Location = New System.Drawing.Point(9, 72)
-        Me.TabControl1.Name = "TabControl1"
-        Me.TabControl1.SelectedIndex = 0
-        Me.TabControl1.Size = New System.Drawing.Size(994, 408)
-        Me.TabControl1.TabIndex = 33
+        Me.tabListen.Controls.Add(Me.tabPers)
+        Me.tabListen.Controls.Add(Me.tabAusweis)
+        Me.tabListen.Controls.Add(Me.tabTitel)
+        Me.tabListen.Location = New System.Drawing.Point(9, 72)
+        Me.tabListen.Name = "tabListen"
+        Me.tabListen.SelectedIndex = 0
+        Me.tabListen.Size = New System.Drawing.Size(994, 408)
+        Me.tabListen.TabIndex = 33
         '
         'tabAusweis
         '
@@ -742,7 +742,7 @@ Partial Class PersMain
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 95.0!))
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 127.0!))
         Me.TableLayoutPanel2.Controls.Add(Me.lblFilter, 5, 0)
-        Me.TableLayoutPanel2.Controls.Add(Me.DataGridFilterBox1, 6, 0)
+        Me.TableLayoutPanel2.Controls.Add(Me.filterBoxListen, 6, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.FlowLayoutPanel1, 0, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.FlowLayoutPanel2, 0, 1)
         Me.TableLayoutPanel2.Controls.Add(Me.cmdVerwaltung, 7, 1)
@@ -767,24 +767,24 @@ Partial Class PersMain
         Me.lblFilter.TabIndex = 17
         Me.lblFilter.Text = "keine Daten gefunden!"
         '
-        'DataGridFilterBox1
+        'filterBoxListen
         '
-        Me.DataGridFilterBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TableLayoutPanel2.SetColumnSpan(Me.DataGridFilterBox1, 2)
-        Me.DataGridFilterBox1.Datagrid = Me.dgPers
-        Me.DataGridFilterBox1.ExcludeColumns = New String(-1) {}
-        Me.DataGridFilterBox1.FilterDelay = 250
-        Me.DataGridFilterBox1.FilterLabel = Me.lblFilter
-        Me.DataGridFilterBox1.FilterPrefix = Nothing
-        Me.DataGridFilterBox1.FilterPrefixOr = False
-        Me.DataGridFilterBox1.Location = New System.Drawing.Point(794, 3)
-        Me.DataGridFilterBox1.ManualFilter = Nothing
-        Me.DataGridFilterBox1.ManualFilterOr = False
-        Me.DataGridFilterBox1.MinimumSize = New System.Drawing.Size(0, 22)
-        Me.DataGridFilterBox1.Name = "DataGridFilterBox1"
-        Me.DataGridFilterBox1.SetFiltertext = ""
-        Me.DataGridFilterBox1.Size = New System.Drawing.Size(197, 22)
-        Me.DataGridFilterBox1.TabIndex = 33
+        Me.filterBoxListen.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel2.SetColumnSpan(Me.filterBoxListen, 2)
+        Me.filterBoxListen.Datagrid = Me.dgPers
+        Me.filterBoxListen.ExcludeColumns = New String(-1) {}
+        Me.filterBoxListen.FilterDelay = 250
+        Me.filterBoxListen.FilterLabel = Me.lblFilter
+        Me.filterBoxListen.FilterPrefix = Nothing
+        Me.filterBoxListen.FilterPrefixOr = False
+        Me.filterBoxListen.Location = New System.Drawing.Point(794, 3)
+        Me.filterBoxListen.ManualFilter = Nothing
+        Me.filterBoxListen.ManualFilterOr = False
+        Me.filterBoxListen.MinimumSize = New System.Drawing.Size(0, 22)
+        Me.filterBoxListen.Name = "filterBoxListen"
+        Me.filterBoxListen.SetFiltertext = ""
+        Me.filterBoxListen.Size = New System.Drawing.Size(197, 22)
+        Me.filterBoxListen.TabIndex = 33
         '
         'FlowLayoutPanel1
         '
@@ -853,7 +853,7 @@ Partial Class PersMain
         Me.FlowLayoutPanel2.Controls.Add(Me.chkAusgetretene)
         Me.FlowLayoutPanel2.Controls.Add(Me.chkBelegDaten)
         Me.FlowLayoutPanel2.Controls.Add(Me.chkShowAdditionalColumns)
-        Me.FlowLayoutPanel2.Controls.Add(Me.Button1)
+        Me.FlowLayoutPanel2.Controls.Add(Me.cmdNeuePersAuswahl)
         Me.FlowLayoutPanel2.Location = New System.Drawing.Point(0, 30)
         Me.FlowLayoutPanel2.Margin = New System.Windows.Forms.Padding(0)
         Me.FlowLayoutPanel2.Name = "FlowLayoutPanel2"
@@ -945,16 +945,16 @@ Partial Class PersMain
         Me.chkShowAdditionalColumns.Text = "zusätzliche Spalten anzeigen"
         Me.chkShowAdditionalColumns.UseVisualStyleBackColor = True
         '
-        'Button1
+        'cmdNeuePersAuswahl
         '
-        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button1.Location = New System.Drawing.Point(172, 30)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(123, 23)
-        Me.Button1.TabIndex = 33
-        Me.Button1.Text = "neue persauswahl"
-        Me.Button1.UseVisualStyleBackColor = True
-        Me.Button1.Visible = False
+        Me.cmdNeuePersAuswahl.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdNeuePersAuswahl.Location = New System.Drawing.Point(172, 30)
+        Me.cmdNeuePersAuswahl.Name = "cmdNeuePersAuswahl"
+        Me.cmdNeuePersAuswahl.Size = New System.Drawing.Size(123, 23)
+        Me.cmdNeuePersAuswahl.TabIndex = 33
+        Me.cmdNeuePersAuswahl.Text = "neue persauswahl"
+        Me.cmdNeuePersAuswahl.UseVisualStyleBackColor = True
+        Me.cmdNeuePersAuswahl.Visible = False
         '
         'cmdVerwaltung
         '
@@ -1269,7 +1269,7 @@ Partial Class PersMain
         Me.panPers.Panel1.PerformLayout()
         CType(Me.panPers, System.ComponentModel.ISupportInitialize).EndInit()
         Me.panPers.ResumeLayout(False)
-        Me.TabControl1.ResumeLayout(False)
+        Me.tabListen.ResumeLayout(False)
         Me.tabAusweis.ResumeLayout(False)
         CType(Me.dgAusweis, System.ComponentModel.ISupportInitialize).EndInit()
         Me.cmsAusweis.ResumeLayout(False)

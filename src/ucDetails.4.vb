@@ -388,9 +388,6 @@ Partial Public Class ucDetails
 
 #End Region
 
-#Region "Bestandteil von Aktualisierung"
-
-#End Region
 
   Private Function GetRaumBez(ByVal RaumId As Object) As String
     Dim sql As String

@@ -4,9 +4,6 @@ Imports TORTERIO.BLL.Persons
 Partial Public Class ucDetails
     Inherits System.Windows.Forms.UserControl
 
-#Region "Members"
-
-#End Region
 
     Private Sub cmdPrintAusweis_Click(sender As Object, e As EventArgs) Handles cmdPrintAusweis.Click
         Try

@@ -27,7 +27,7 @@ Public Class AusweisTests
     Public Sub Ausweisliste_anlegen_ausgeben_bearbeiten_und_zuruecknehmen()
         Person("0000001", "Huber", "Eva", 10)
         Starte()
-        Main.TabControl1.SelectedTab = Main.tabAusweis
+        Main.tabListen.SelectedTab = Main.tabAusweis
         Dim name = "", status = ""
         BeiDialog(Of FEditAusweis)(
             Sub(f)
@@ -171,7 +171,7 @@ Public Class AusweisTests
         Person("0000001", "Huber", "Eva", 10)
         Ds.ExcecuteNonQuery("insert into T_FMS_PERS_AUSWEIS (ausweisnr, pnr) values ('F-1', '0000001')")
         Starte()
-        Main.TabControl1.SelectedTab = Main.tabAusweis
+        Main.tabListen.SelectedTab = Main.tabAusweis
         BeiDialog(Of FEditAusweis)(
             Sub(f)
                 f.cmbAusgabe.SelectedValue = 2
@@ -216,7 +216,7 @@ Public Class AusweisTests
     <Fact>
     Public Sub Ausgabe_erst_nach_dem_Speichern_Rueckgabe_im_Dialog_mit_Schein()
         Starte()
-        Main.TabControl1.SelectedTab = Main.tabAusweis
+        Main.tabListen.SelectedTab = Main.tabAusweis
         Dim status = ""
         BeiDialog(Of FEditAusweis)(
             Sub(f)

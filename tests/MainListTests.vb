@@ -38,9 +38,9 @@ Public Class MainListTests
         Assert.Equal("5000001", Pnrs())
 
         Main.cmbPerstypen.SelectedValue = 10
-        Main.DataGridFilterBox1.SetFiltertext = "muster"
+        Main.filterBoxListen.SetFiltertext = "muster"
         Assert.Equal("0000002", Pnrs())
-        Main.DataGridFilterBox1.SetFiltertext = ""
+        Main.filterBoxListen.SetFiltertext = ""
 
         Person("0000003", "Neu", "Nora", 10)
         Klick(Main.picReload)
@@ -138,7 +138,7 @@ Public Class MainListTests
         Starte()
         Assert.True(Main.cmsAdd.Enabled)
         Assert.NotNull(Main.dgPers.Columns("colDelete"))
-        Assert.True(Main.TabControl1.TabPages.ContainsKey("tabAusweis"))
+        Assert.True(Main.tabListen.TabPages.ContainsKey("tabAusweis"))
         Container.Close()
 
         Setze("Recht.Personaldatenverwaltung", "500;True;False")
@@ -150,7 +150,7 @@ Public Class MainListTests
         Assert.False(Main.cmsAdd.Enabled)
         Assert.Null(Main.dgPers.Columns("colDelete"))
         Assert.False(Main.dgPers.Columns("colRechtZuUser").Visible)
-        Assert.False(Main.TabControl1.TabPages.ContainsKey("tabAusweis"))
+        Assert.False(Main.tabListen.TabPages.ContainsKey("tabAusweis"))
         Assert.False(Main.cmnuVirtuellePersonAdd.Visible)
         Assert.Equal("0000001", Pnrs())
     End Sub

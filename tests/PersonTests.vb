@@ -142,7 +142,7 @@ Public Class PersonTests
         Person("0000001", "Huber", "Eva", 10)
         Person("0000002", "Alt", "Anna", 20, "AUSDAT=01.01.2020")
         Starte()
-        Main.DataGridFilterBox1.SetFiltertext = "huber"
+        Main.filterBoxListen.SetFiltertext = "huber"
         TORTERIO.SessionService.SetValue("PersMain_SelectSpecificMember", "0000002;1;x")
         Assert.Equal("0000002", Main.dgPers.SelectedRows(0).Cells("colpnr").Value)
         Assert.Equal(-1, Main.cmbPerstypen.SelectedValue)
@@ -160,7 +160,7 @@ Public Class PersonTests
         Starte()
         Assert.Equal({"Zentrale"}, CType(Main.cmbLiegenschaftTitel.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("Wirtschaftskoerper")).ToArray)
         Assert.Equal(0, Main.dgTitelNeu.Rows.Count)
-        Main.TabControl1.SelectedTab = Main.TabControl1.TabPages("tabTitel")
+        Main.tabListen.SelectedTab = Main.tabListen.TabPages("tabTitel")
         Main.cmbTitelart.SelectedValue = "AKGRK"
         Main.cmbTitel.SelectedValue = "Dr."
         Main.tbNeuerTitel.Text = "Dr. med."
