@@ -93,7 +93,7 @@ Partial Public Class ucDetails
             Return m_Row
         End Get
     End Property
-#Region "Planstellen"
+#Region "Ausgeblendete Seiten"
 
 
     Private HiddenPage As New List(Of TabPage)

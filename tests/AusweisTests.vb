@@ -1,5 +1,5 @@
-' ID cards: the card tab with FEditAusweis and FAusweisRueck (J15), the card import (J16) and the
-' card in the details panel (J23).
+' ID cards: the card tab with FEditAusweis and FAusweisRueck, the card import and the
+' card in the details panel.
 Public Class AusweisTests
     Inherits TestHost
 

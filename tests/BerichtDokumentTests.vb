@@ -1,5 +1,5 @@
-' Documents of a person (J7), rights reports (J8), reports from the header button (J9) and the
-' reminders in the details panel (J26).
+' Documents of a person, rights reports, reports from the header button and the
+' reminders in the details panel.
 Public Class BerichtDokumentTests
     Inherits TestHost
 

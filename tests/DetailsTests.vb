@@ -1,5 +1,5 @@
-' Details panel: show (J20) and save (J21) a person, employee types (J22), photo (J24), extra data
-' with the pneumatic-post list (J25) and reloading the combos (J30).
+' Details panel: show and save a person, employee types, photo, extra data
+' with the pneumatic-post list and reloading the combos.
 Public Class DetailsTests
     Inherits TestHost
 

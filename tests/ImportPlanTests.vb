@@ -1,4 +1,4 @@
-' Excel imports (J18), external person data (J19) and photos on the plan (J13). The imports open
+' Excel imports, external person data and photos on the plan. The imports open
 ' their workbooks under the paths the plug-in writes; under Mono such a path names a file in the
 ' working directory, where the test writes a small workbook.
 Imports System.IO

@@ -1,5 +1,5 @@
-' Start (J1), list filters (J2), row colours and sort columns (J3), extra columns and saved view
-' (J4) and rights (J14), through PersMain in a container form as the host example starts it.
+' Start, list filters, row colours and sort columns, extra columns and saved view
+' and rights, through PersMain in a container form as the host example starts it.
 Public Class MainListTests
     Inherits TestHost
 

@@ -1,4 +1,4 @@
-' The value parsers (J31): their rules and error paths.
+' The value parsers: their rules and error paths.
 Public Class ParserTests
 
     <Fact>

@@ -1,5 +1,5 @@
-' Persons: add (J5), delete (J6), copy and drag (J11), selection from another module (J12),
-' titles (J17), through PersMain in a container form.
+' Persons: add, delete, copy and drag, selection from another module,
+' titles, through PersMain in a container form.
 Public Class PersonTests
     Inherits TestHost
 

@@ -1,5 +1,5 @@
-' Virtual persons: add, rename and ident update (J10), the assignments tab of a virtual person
-' (J27), a person's virtual assignments in the details (J28) and the report FBericht (J29).
+' Virtual persons: add, rename and ident update, the assignments tab of a virtual person,
+' a person's virtual assignments in the details and the report FBericht.
 Imports TORTERIO.BLL
 Imports TORTERIO.BLL.Persons
 
