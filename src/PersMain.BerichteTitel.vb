@@ -14,37 +14,37 @@ Partial Public Class PersMain
 #Region "Datagrid"
     Public Shared Sub AddTextboxColumnToDG(dg As DataGridView, Spaltenname As String, Headertext As String, Datenfeldname As String, maxLength As Integer, Spaltenbreite As Integer, Optional auffuellen As DataGridViewAutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None, Optional onlyread As Boolean = False, Optional Visible As Boolean = True, Optional FormatStyle As String = "", Optional Ausrichtung As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleLeft)
 
-        Dim dau As New DataGridViewTextBoxColumn
-        dau.MaxInputLength = maxLength
-        dau.Width = Spaltenbreite
-        dau.Name = Spaltenname
-        dau.HeaderText = Headertext
-        dau.DataPropertyName = Datenfeldname
-        dau.AutoSizeMode = auffuellen
-        dau.ReadOnly = onlyread
-        dau.Visible = Visible
+        Dim col As New DataGridViewTextBoxColumn
+        col.MaxInputLength = maxLength
+        col.Width = Spaltenbreite
+        col.Name = Spaltenname
+        col.HeaderText = Headertext
+        col.DataPropertyName = Datenfeldname
+        col.AutoSizeMode = auffuellen
+        col.ReadOnly = onlyread
+        col.Visible = Visible
         ' An empty FormatStyle leaves the column's default format unchanged.
-        If FormatStyle <> String.Empty Then dau.DefaultCellStyle.Format = FormatStyle
-        dau.DefaultCellStyle.Alignment = Ausrichtung
-        dg.Columns.Add(dau)
+        If FormatStyle <> String.Empty Then col.DefaultCellStyle.Format = FormatStyle
+        col.DefaultCellStyle.Alignment = Ausrichtung
+        dg.Columns.Add(col)
     End Sub
 
     Public Shared Sub dgAddDeleteColumn(dg As DataGridView)
-        Dim dau As New DataGridViewImageColumn
-        dau.Image = My.Resources.i_del
-        dau.Name = "colDelete"
-        dau.Width = 30
-        dau.HeaderText = ""
-        dg.Columns.Add(dau)
+        Dim col As New DataGridViewImageColumn
+        col.Image = My.Resources.i_del
+        col.Name = "colDelete"
+        col.Width = 30
+        col.HeaderText = ""
+        dg.Columns.Add(col)
     End Sub
 
     Public Shared Sub dgAddEditColumn(dg As DataGridView)
-        Dim dau As New DataGridViewImageColumn
-        dau.Image = My.Resources.i_edit
-        dau.Name = "colEdit"
-        dau.Width = 30
-        dau.HeaderText = ""
-        dg.Columns.Add(dau)
+        Dim col As New DataGridViewImageColumn
+        col.Image = My.Resources.i_edit
+        col.Name = "colEdit"
+        col.Width = 30
+        col.HeaderText = ""
+        dg.Columns.Add(col)
     End Sub
 
 #End Region

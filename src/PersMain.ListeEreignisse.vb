@@ -278,9 +278,9 @@ Partial Public Class PersMain
     Private Sub cmnAddAusweis_Click(sender As Object, e As EventArgs) Handles cmnAddAusweis.Click
         Try
             ' A new card starts with id 0 and no person assignment.
-            Dim neuerAusweis As New FEditAusweis(m_datasource, EnumAusweis.Neu, 0, False)
-            neuerAusweis.StartPosition = FormStartPosition.CenterParent
-            neuerAusweis.ShowDialog()
+            Dim ausweisDialog As New FEditAusweis(m_datasource, EnumAusweis.Neu, 0, False)
+            ausweisDialog.StartPosition = FormStartPosition.CenterParent
+            ausweisDialog.ShowDialog()
             ' The list reloads whatever result the dialog returns.
             LoadDatenAusweis()
 
@@ -300,9 +300,9 @@ Partial Public Class PersMain
                 Dim zuwpnr As Boolean = Rdv.Item("zuwpnr")
 
 
-                Dim neuerAusweis As New FEditAusweis(m_datasource, EnumAusweis.Bearbeiten, aid, zuwpnr)
-                neuerAusweis.StartPosition = FormStartPosition.CenterParent
-                neuerAusweis.ShowDialog()
+                Dim ausweisDialog As New FEditAusweis(m_datasource, EnumAusweis.Bearbeiten, aid, zuwpnr)
+                ausweisDialog.StartPosition = FormStartPosition.CenterParent
+                ausweisDialog.ShowDialog()
                 LoadDatenAusweis()
             End If
 
@@ -327,9 +327,9 @@ Partial Public Class PersMain
                         LoadDatenAusweis()
                     End If
                 ElseIf dgAusweis.Columns(e.ColumnIndex).Name = "colEdit" Then
-                    Dim neuerAusweis As New FEditAusweis(m_datasource, EnumAusweis.Bearbeiten, Rdv.Item("autoid"), Rdv.Item("zuwpnr"))
-                    neuerAusweis.StartPosition = FormStartPosition.CenterParent
-                    neuerAusweis.ShowDialog()
+                    Dim ausweisDialog As New FEditAusweis(m_datasource, EnumAusweis.Bearbeiten, Rdv.Item("autoid"), Rdv.Item("zuwpnr"))
+                    ausweisDialog.StartPosition = FormStartPosition.CenterParent
+                    ausweisDialog.ShowDialog()
                     LoadDatenAusweis()
                 End If
             End If
