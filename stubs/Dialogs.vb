@@ -71,7 +71,7 @@ End Namespace
 
 Namespace Global.TORTERIO.BLL
 
-    ''' <summary>Auswahl eines Eintrags aus einer Tabelle; AuswahlString ist der Schlüssel der Wahl, in Anführungszeichen, wenn RueckgabeNumericOrString es verlangt.</summary>
+    ''' <summary>Auswahl eines Eintrags aus einer Tabelle; AuswahlString ist der Schlüssel der Wahl (leer, wenn keiner gewählt ist), in Anführungszeichen, wenn RueckgabeNumericOrString es verlangt.</summary>
     Public Class FAuswahl
         Inherits Form
         Public ReadOnly Property Grid As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .AllowUserToAddRows = False, .AutoGenerateColumns = False, .MultiSelect = False}
@@ -87,7 +87,7 @@ Namespace Global.TORTERIO.BLL
             Grid.DataSource = Daten
             Dim ok As New Button With {.Text = "OK", .Dock = DockStyle.Bottom}
             AddHandler ok.Click, Sub()
-                                     If Grid.CurrentRow IsNot Nothing Then AuswahlString = String.Format(If(RueckgabeNumericOrString = EnumRueckgabeNumericOrString.mitKonkatenationundAnfuehrungszeichenString, "'{0}'", "{0}"), CType(Grid.CurrentRow.DataBoundItem, DataRowView)(m_Key))
+                                     If Grid.CurrentRow IsNot Nothing AndAlso Convert.ToString(CType(Grid.CurrentRow.DataBoundItem, DataRowView)(m_Key)) <> "" Then AuswahlString = String.Format(If(RueckgabeNumericOrString = EnumRueckgabeNumericOrString.mitKonkatenationundAnfuehrungszeichenString, "'{0}'", "{0}"), CType(Grid.CurrentRow.DataBoundItem, DataRowView)(m_Key))
                                      DialogResult = DialogResult.OK
                                  End Sub
             Controls.AddRange(New Control() {Grid, ok})

@@ -187,6 +187,14 @@ Public Class VirtuelleTests
         Assert.Equal(2, d.dgPersVirtuelleZuweisung.Rows.Count)
 
         BeiDialog(Of FAuswahl)(Sub(f)
+                                   f.Grid.CurrentCell = f.Grid.Rows(0).Cells(0)
+                                   Alle(f).OfType(Of Button).First.PerformClick()
+                               End Sub)
+        Klick(d.cmdPersZuVirtueller)
+        Assert.Equal(2, d.dgPersVirtuelleZuweisung.Rows.Count)
+        Assert.Equal(2L, Wert("select count(*) from T_FMS_PERSON_VIRTUELLE"))
+
+        BeiDialog(Of FAuswahl)(Sub(f)
                                    f.Grid.CurrentCell = f.Grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colPNR").Value) = "5000003").Cells(0)
                                    Alle(f).OfType(Of Button).First.PerformClick()
                                End Sub)
