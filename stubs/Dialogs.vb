@@ -87,7 +87,8 @@ Namespace Global.TORTERIO.BLL
             Grid.DataSource = Daten
             Dim ok As New Button With {.Text = "OK", .Dock = DockStyle.Bottom}
             AddHandler ok.Click, Sub()
-                                     If Grid.CurrentRow IsNot Nothing AndAlso Convert.ToString(CType(Grid.CurrentRow.DataBoundItem, DataRowView)(m_Key)) <> "" Then AuswahlString = String.Format(If(RueckgabeNumericOrString = EnumRueckgabeNumericOrString.mitKonkatenationundAnfuehrungszeichenString, "'{0}'", "{0}"), CType(Grid.CurrentRow.DataBoundItem, DataRowView)(m_Key))
+                                     Dim key = If(Grid.CurrentRow Is Nothing, "", Convert.ToString(CType(Grid.CurrentRow.DataBoundItem, DataRowView)(m_Key)))
+                                     If key <> "" Then AuswahlString = String.Format(If(RueckgabeNumericOrString = EnumRueckgabeNumericOrString.mitKonkatenationundAnfuehrungszeichenString, "'{0}'", "{0}"), key)
                                      DialogResult = DialogResult.OK
                                  End Sub
             Controls.AddRange(New Control() {Grid, ok})
